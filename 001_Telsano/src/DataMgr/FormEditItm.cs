@@ -8,7 +8,6 @@ using Telsano.Data;
 using Telsano.Setting;
 using Telsano.Utility;
 
-using Telsano.Windows;
 
 
 namespace DataMgr
@@ -748,7 +747,7 @@ namespace DataMgr
 			}
 
 			// Update Common Data Timestamp
-			if (e.DataState == AwNavigateProcessState.Processed)
+			if (e.DataState == AwDataState.Modified)
 			{
 				// Only a navigation that actually changed data marks the shared common data as
 				// updated.

@@ -1250,7 +1250,7 @@ namespace DataMgr
 			}
 
 			// Update the CommonDs.
-			if (e.DataState == AwNavigateDataState.HasChangedRow)
+			if (e.DataState == AwDataState.Modified)
 			{
 				// Only navigations that changed a row touch the common data timestamp; other
 				// navigations leave it unchanged.
