@@ -53,8 +53,8 @@ namespace Telsano.Tests
 		/// </summary>
 		public static void AddPerson(string fileName, string id2, string name, string itm1)
 		{
-			string sql = "Insert Into psntbl Values ('01', '" + id2 + "', '" + name + "', '', '', '', '', '', '', '', '', '', '', '"
-				+ itm1 + "', '0', '0', '', '01', #2005/03/14 13:45:10#)";
+			string sql = "Insert Into psntbl (psn_id1, psn_id2, psn_name1, psn_name2, psn_itm1_id, psn_itm2_id, psn_other, psn_editor_id, psn_timestamp) "
+				+ "Values ('01', '" + id2 + "', '" + name + "', '', '" + itm1 + "', '0', '', '01', #2005/03/14 13:45:10#)";
 			Assert.True(new AwDbData(fileName).Execute(sql, true), sql);
 		}
 
