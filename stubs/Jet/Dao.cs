@@ -1,3 +1,5 @@
+// Stand-in for DAO 3.6 (the DAO interop assembly over the Jet engine): the objects and members Telsano's
+// AwDao calls, working on the SQLite files of the Jet stand-in (JetProvider.cs).
 using System;
 using System.Collections;
 using System.Collections.Generic;
@@ -8,8 +10,6 @@ using Mono.Data.Sqlite;
 
 namespace DAO
 {
-	// Stand-in for DAO 3.6 (the DAO interop assembly over the Jet engine): the objects and members
-	// Telsano's AwDao calls, working on the SQLite files of the Jet stand-in (JetProvider.cs).
 	// Field properties such as AllowZeroLength are kept in the file's MSysProperties table (stored,
 	// not enforced). Replication is in JetReplication.cs.
 

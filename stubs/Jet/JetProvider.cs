@@ -1,3 +1,5 @@
+// Stand-in for the Jet 4.0 OLE DB provider (System.Data.OleDb with Microsoft.Jet.OLEDB.4.0): an ADO.NET
+// provider over SQLite files, through Debian's Mono.Data.Sqlite and the system's libsqlite3.
 using System;
 using System.Collections.Generic;
 using System.Data;
@@ -10,11 +12,9 @@ using Mono.Data.Sqlite;
 namespace Jet
 {
 	/// <summary>
-	/// Stand-in for the Jet 4.0 OLE DB provider (System.Data.OleDb with Provider=Microsoft.Jet.OLEDB.4.0):
-	/// an ADO.NET provider over SQLite files (Debian's Mono.Data.Sqlite and the system's libsqlite3).
-	/// Registered in the configuration under the invariant name "Jet.Sqlite". It takes the Jet connection
-	/// string (only its Data Source is used) and the Jet SQL the program sends; SQLite runs it as it is
-	/// but for the #date# literals, which become 'yyyy-MM-dd HH:mm:ss' text, the form in which
+	/// The provider's factory, registered in the configuration under the invariant name "Jet.Sqlite".
+	/// It takes the Jet connection string (only its Data Source is used) and the Jet SQL the program
+	/// sends; SQLite runs it as it is but for the #date# literals, which become 'yyyy-MM-dd HH:mm:ss' text, the form in which
 	/// Mono.Data.Sqlite stores DateTime values and reads DateTime columns back.
 	/// Parameters are positional (?), as with OleDb.
 	/// </summary>

@@ -1,3 +1,5 @@
+// Stand-in for Jet replication (DAO 3.6: Replicable, MakeReplica, Synchronize), done in the SQLite files
+// of the Jet stand-in.
 using System;
 using System.Collections.Generic;
 using System.Data;
