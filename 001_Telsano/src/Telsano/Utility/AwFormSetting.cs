@@ -44,6 +44,8 @@ namespace Telsano.Utility
 				}
 				if (area.IntersectsWith(new Rectangle(left, top, f.Width, f.Height)))
 				{
+					// Manual, so that StartPosition (CenterScreen) is not applied after Load.
+					f.StartPosition = FormStartPosition.Manual;
 					f.Location = new Point(left, top);
 				}
 			}
