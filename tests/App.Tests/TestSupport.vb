@@ -49,4 +49,10 @@ Public Module TestSupport
 		Return form
 	End Function
 
+	''' <summary>Makes a new data file at the path through FormMain's own createNewDataFile, as File › Create does.</summary>
+	Public Function NewDataFile( form As FormMain, fileName As String ) As Boolean
+		Dim create As MethodInfo = GetType(FormMain).GetMethod( "createNewDataFile", BindingFlags.NonPublic Or BindingFlags.Instance )
+		Return CBool( create.Invoke( form, { fileName } ) ) AndAlso New Telsano.Data.AwDao().ConvertToAllowZeroLength( fileName )
+	End Function
+
 End Module
