@@ -86,18 +86,4 @@ Public Class FormMainTests
 		End Try
 	End Sub
 
-	<Fact( Skip:="Mono 6.8 here does not hand documents or URLs to xdg-open: Process.Start throws (README, Stand-ins)" )>
-	Public Sub WebsiteGoesToTheDesktopOpener()
-		Dim log As String = Path.GetTempFileName()
-		Environment.SetEnvironmentVariable( "XDG_OPEN_LOG", log )
-		Dim form As FormMain = Start()
-		Try
-			CType( Member( form, "menuHelpWebsite" ), MenuItem ).PerformClick()
-			Assert.Equal( { "http://www.vendor.example/en/" }, File.ReadAllLines( log ) )
-		Finally
-			form.Close()
-			File.Delete( log )
-		End Try
-	End Sub
-
 End Class
