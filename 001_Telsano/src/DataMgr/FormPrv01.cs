@@ -444,6 +444,8 @@ namespace DataMgr {
 					_dv.RowFilter = "";
 					break;
 				case 1:		//-- Search
+					//-- No page while the dialog changes the filter (Mono paints the page before ShowDialog returns)
+					awPrintPreview1.PageCount = 0;
 					FormDlgSearch frm = new FormDlgSearch(_dbExData);
 					frm.ShowDialog(this);
 					break;

@@ -435,6 +435,8 @@ namespace DataMgr
 				case 1:		// Search
 					// The dialog works on the same data object, so any filter it sets shows up in
 					// _dv.
+					// No page while the dialog changes the filter (Mono paints the page before ShowDialog returns)
+					awPrintPreview1.PageCount = 0;
 					FormDlgSearch frm = new FormDlgSearch(_dbExData);
 					frm.ShowDialog(this);
 					break;
