@@ -473,6 +473,12 @@ namespace Telsano.Data
 				}
 			this.boundControlsBeginUpdate();
 
+			// .NET's EndCurrentEdit pulls the bound controls' values, Mono's does not: the focused
+			// control, whose edit is not yet validated (a shortcut key keeps the focus), is written here.
+			for (int intCnt = 0; intCnt < _bmb.Bindings.Count; intCnt++)
+				if (_bmb.Bindings[intCnt].Control.Focused)
+					_bmb.Bindings[intCnt].WriteValue();
+
 			//-----
 			// Update
 			//-----
@@ -982,7 +988,13 @@ namespace Telsano.Data
 			else
 				condition = "";
 
+			// Mono's CurrencyManager keeps a position past the filtered rows (.NET's brings it back):
+			// filtered from the first row, the position is set again afterwards.
+			int tempPosition = _bmb.Position;
+			if (0 < _bmb.Count)
+				_bmb.Position = 0;
 			_dv.RowFilter = condition;
+			positionMove(tempPosition);
 		}
 
 		#endregion
