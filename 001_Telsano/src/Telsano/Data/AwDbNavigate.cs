@@ -494,6 +494,11 @@ namespace Telsano.Data
 			updateRowResult updateRowResult =
 				updateCurrentRow(
 					_navigateCurrentRowColsName, _navigateCurrentRowColsValue);
+			// .NET's CurrencyManager shows a changed current row (stamped, reloaded) in the bound
+			// controls, Mono's does not: they read it again.
+			if (0 < _bmb.Count)
+				for (int intCnt = 0; intCnt < _bmb.Bindings.Count; intCnt++)
+					_bmb.Bindings[intCnt].ReadValue();
 
 			// for ListBox Navigation Control
 			if (_navigateListBox != null)
