@@ -473,6 +473,12 @@ namespace Telsano.Data
 				}
 			this.boundControlsBeginUpdate();
 
+			// .NET's EndCurrentEdit pulls the bound controls' values, Mono's does not: the focused
+			// control, whose edit is not yet validated (a shortcut key keeps the focus), is written here.
+			for (int intCnt = 0; intCnt < _bmb.Bindings.Count; intCnt++)
+				if (_bmb.Bindings[intCnt].Control.Focused)
+					_bmb.Bindings[intCnt].WriteValue();
+
 			//-----
 			// Update
 			//-----
@@ -488,6 +494,11 @@ namespace Telsano.Data
 			updateRowResult updateRowResult =
 				updateCurrentRow(
 					_navigateCurrentRowColsName, _navigateCurrentRowColsValue);
+			// .NET's CurrencyManager shows a changed current row (stamped, reloaded) in the bound
+			// controls, Mono's does not: they read it again.
+			if (0 < _bmb.Count)
+				for (int intCnt = 0; intCnt < _bmb.Bindings.Count; intCnt++)
+					_bmb.Bindings[intCnt].ReadValue();
 
 			// for ListBox Navigation Control
 			if (_navigateListBox != null)
@@ -982,7 +993,13 @@ namespace Telsano.Data
 			else
 				condition = "";
 
+			// Mono's CurrencyManager keeps a position past the filtered rows (.NET's brings it back):
+			// filtered from the first row, the position is set again afterwards.
+			int tempPosition = _bmb.Position;
+			if (0 < _bmb.Count)
+				_bmb.Position = 0;
 			_dv.RowFilter = condition;
+			positionMove(tempPosition);
 		}
 
 		#endregion
