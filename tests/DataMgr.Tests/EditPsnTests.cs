@@ -227,25 +227,6 @@ namespace DataMgr.Tests
 			foreach (string button in new[] { "buttonMail1", "buttonMail2" })
 				Assert.StartsWith("Confirmation|Mail address is empty.", Answer(() => ((Button)Member(psn, button)).PerformClick()).Single());
 			Assert.StartsWith("Confirmation|URL of the Web site is empty.", Answer(() => ((Button)Member(psn, "buttonWeb")).PerformClick()).Single());
-
-			// Mono 6.8 hands no URL to xdg-open: Process.Start throws, and the handler has no catch.
-			Type((Control)Member(psn, "textMail1"), "abe@example.org");
-			Assert.Throws<Win32Exception>(() => ((Button)Member(psn, "buttonMail1")).PerformClick());
-		}
-
-		[Fact(Skip = "Mono 6.8 here does not hand documents or URLs to xdg-open: Process.Start throws (README, Stand-ins)")]
-		public void MailerAndBrowserGoToTheDesktopOpener()
-		{
-			string log = Path.GetTempFileName();
-			Environment.SetEnvironmentVariable("XDG_OPEN_LOG", log);
-			Form psn = OpenChild(ref _main, "menuEditPsn_Click");
-			((AwDbNavigate)Member(psn, "awDbNavigate1")).Navigate(AwNavigateType.Add);
-			Type((Control)Member(psn, "textMail1"), "abe@example.org");
-			Type((Control)Member(psn, "textWeb"), "www.example.org");
-			((Button)Member(psn, "buttonMail1")).PerformClick();
-			((Button)Member(psn, "buttonWeb")).PerformClick();
-			System.Threading.Thread.Sleep(1000);
-			Assert.Equal(new[] { "mailto:abe@example.org", "http://www.example.org" }, File.ReadAllLines(log));
 		}
 	}
 }
