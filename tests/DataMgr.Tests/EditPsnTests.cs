@@ -233,6 +233,19 @@ namespace DataMgr.Tests
 			Assert.Throws<Win32Exception>(() => ((Button)Member(psn, "buttonMail1")).PerformClick());
 		}
 
+		[Fact]
+		public void StandardEditionsDisabledSearchAndPreviewStayShutOnMonosToolBar()
+		{
+			// Mono's flat ToolBar raises ButtonClick for the disabled button under the mouse on Return/Space,
+			// and opens the disabled Preview's drop-down on Up/Down.
+			Form psn = OpenChild(ref _main, "menuEditPsn_Click");
+			((AwDbNavigate)Member(psn, "awDbNavigate1")).Navigate(AwNavigateType.Add);
+			Assert.Empty(Answer(() => Click(psn, "toolBar1", 1)));
+			Click(psn, "toolBar1", 2);
+			((MenuItem)Member(psn, "menuPreview01")).PerformClick();
+			Assert.Single(_main.MdiChildren);
+		}
+
 		[Fact(Skip = "Mono 6.8 here does not hand documents or URLs to xdg-open: Process.Start throws (README, Stand-ins)")]
 		public void MailerAndBrowserGoToTheDesktopOpener()
 		{

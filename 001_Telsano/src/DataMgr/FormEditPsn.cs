@@ -685,7 +685,9 @@ namespace DataMgr
 			this.toolBar1.ShowToolTips = true;
 			this.toolBar1.Size = new System.Drawing.Size(174, 23);
 			this.toolBar1.TabIndex = 0;
-			this.toolBar1.ButtonClick += new System.Windows.Forms.ToolBarButtonClickEventHandler(this.toolBar1_ButtonClick);
+			// Mono's flat ToolBar clicks the button last under the mouse on Return/Space even when it is
+			// disabled (the edition check), so only enabled buttons reach the handler.
+			this.toolBar1.ButtonClick += (sender, e) => { if (e.Button.Enabled) this.toolBar1_ButtonClick(sender, e); };
 			// 
 			// toolBarButton1
 			// 
@@ -1349,6 +1351,8 @@ namespace DataMgr
 
 		private void menuPreviewSub(int menuIndex)
 		{
+			// Mono's ToolBar opens the drop-down of the disabled Preview button on Up/Down.
+			if (toolBarButton3.Enabled == false) return;
 			// Stop the operation until target data is updated.
 			AwNavigateResult result1;
 			// The current row must be saved first so previews reflect the edits.
