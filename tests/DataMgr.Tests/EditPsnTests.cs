@@ -228,5 +228,18 @@ namespace DataMgr.Tests
 				Assert.StartsWith("Confirmation|Mail address is empty.", Answer(() => ((Button)Member(psn, button)).PerformClick()).Single());
 			Assert.StartsWith("Confirmation|URL of the Web site is empty.", Answer(() => ((Button)Member(psn, "buttonWeb")).PerformClick()).Single());
 		}
+
+		[Fact]
+		public void StandardEditionsDisabledSearchAndPreviewStayShutOnMonosToolBar()
+		{
+			// Mono's flat ToolBar raises ButtonClick for the disabled button under the mouse on Return/Space,
+			// and opens the disabled Preview's drop-down on Up/Down.
+			Form psn = OpenChild(ref _main, "menuEditPsn_Click");
+			((AwDbNavigate)Member(psn, "awDbNavigate1")).Navigate(AwNavigateType.Add);
+			Assert.Empty(Answer(() => Click(psn, "toolBar1", 1)));
+			Click(psn, "toolBar1", 2);
+			((MenuItem)Member(psn, "menuPreview01")).PerformClick();
+			Assert.Single(_main.MdiChildren);
+		}
 	}
 }
