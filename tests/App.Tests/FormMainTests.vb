@@ -4,6 +4,11 @@
 ''' </summary>
 Public Class FormMainTests
 
+	''' <summary>As at the program's start, no data file is open (other test classes leave one).</summary>
+	Public Sub New()
+		AppCommon.SrcFileName = ""
+	End Sub
+
 	<Fact>
 	Public Sub StartShowsTitleAndMenusForNoOpenFile()
 		Dim form As FormMain = Start()
