@@ -44,11 +44,8 @@ namespace Telsano.Data
 		/// <returns>成功の場合 true</returns>
 		public bool ConvertToAllowZeroLength(string fileName)
 		{
-			DAO.Database db = null;
-			try
+			return this.withDatabase(fileName, null, delegate(DAO.Database db)
 			{
-				DAO.DBEngine engine = new DAO.DBEngine();
-				db = engine.OpenDatabase(fileName);
 				foreach (DAO.TableDef tdf in db.TableDefs)
 				{
 					if (tdf.Name.StartsWith("MSys"))
@@ -57,17 +54,7 @@ namespace Telsano.Data
 						if (fld.Type == (short)DAO.DataTypeEnum.dbText || fld.Type == (short)DAO.DataTypeEnum.dbMemo)
 							fld.AllowZeroLength = true;
 				}
-				return true;
-			}
-			catch
-			{
-				return false;
-			}
-			finally
-			{
-				if (db != null)
-					db.Close();
-			}
+			});
 		}
 
 		/// <summary>
@@ -78,23 +65,10 @@ namespace Telsano.Data
 		/// <returns>成功の場合 true</returns>
 		public bool ConvertToDesignMaster(string fileName)
 		{
-			DAO.Database db = null;
-			try
+			return this.withDatabase(fileName, true, delegate(DAO.Database db)
 			{
-				DAO.DBEngine engine = new DAO.DBEngine();
-				db = engine.OpenDatabase(fileName, true);
 				db.Properties.Append(db.CreateProperty("Replicable", DAO.DataTypeEnum.dbText, "T"));
-				return true;
-			}
-			catch
-			{
-				return false;
-			}
-			finally
-			{
-				if (db != null)
-					db.Close();
-			}
+			});
 		}
 
 		/// <summary>
@@ -106,25 +80,12 @@ namespace Telsano.Data
 		/// <returns>成功の場合 true</returns>
 		public bool MakeReplica(string sourceFileName, string newReplicaFileName)
 		{
-			DAO.Database db = null;
-			try
+			return this.withDatabase(sourceFileName, null, delegate(DAO.Database db)
 			{
-				DAO.DBEngine engine = new DAO.DBEngine();
-				db = engine.OpenDatabase(sourceFileName);
 				if (File.Exists(newReplicaFileName))
 					File.Delete(newReplicaFileName);
 				db.MakeReplica(newReplicaFileName, "Replica of " + sourceFileName);
-				return true;
-			}
-			catch
-			{
-				return false;
-			}
-			finally
-			{
-				if (db != null)
-					db.Close();
-			}
+			});
 		}
 
 		/// <summary>
@@ -135,23 +96,10 @@ namespace Telsano.Data
 		/// <returns>成功の場合 true</returns>
 		public bool Synchronize(string srcFileName, string dstFileName)
 		{
-			DAO.Database db = null;
-			try
+			return this.withDatabase(srcFileName, null, delegate(DAO.Database db)
 			{
-				DAO.DBEngine engine = new DAO.DBEngine();
-				db = engine.OpenDatabase(srcFileName);
 				db.Synchronize(dstFileName, DAO.SynchronizeTypeEnum.dbRepImpExpChanges);
-				return true;
-			}
-			catch
-			{
-				return false;
-			}
-			finally
-			{
-				if (db != null)
-					db.Close();
-			}
+			});
 		}
 
 		/// <summary>
@@ -201,6 +149,33 @@ namespace Telsano.Data
 			finally
 			{
 				db.Close();
+			}
+		}
+
+		/// <summary>
+		/// データファイルを開いて処理を行い、閉じます
+		/// </summary>
+		/// <param name="fileName">データファイル名</param>
+		/// <param name="options">OpenDatabase の Options（true は排他）</param>
+		/// <param name="action">処理</param>
+		/// <returns>成功の場合 true、例外の場合 false</returns>
+		private bool withDatabase(string fileName, object options, Action<DAO.Database> action)
+		{
+			DAO.Database db = null;
+			try
+			{
+				db = new DAO.DBEngine().OpenDatabase(fileName, options);
+				action(db);
+				return true;
+			}
+			catch
+			{
+				return false;
+			}
+			finally
+			{
+				if (db != null)
+					db.Close();
 			}
 		}
 	}
