@@ -235,6 +235,10 @@ Public Class FileJobsTests
 		Execute( source, "INSERT INTO psntbl (psn_id1, psn_id2, psn_name1) VALUES ('01', '00001', 'Ann')" )
 		Assert.StartsWith( "Confirmation|Data file selection is not right.", Click( "menuFileCreateReplica", source, source ).Last() )
 		Assert.False( File.Exists( replica ) )
+		Dim empty As String = Path.Combine( _dir, "empty.mdb" )
+		File.WriteAllText( empty, "" )
+		Assert.StartsWith( "Confirmation|An error occurred.", Click( "menuFileCreateReplica", empty, replica ).Last() )
+		Assert.Equal( 0L, New FileInfo( empty ).Length )
 
 		Assert.StartsWith( "Confirmation|Replica was created.", Click( "menuFileCreateReplica", source, replica ).Last() )
 		Click( "menuFileOpen", replica, Login( New List(Of String), False, 1, "" ) )

@@ -65,8 +65,13 @@ namespace DataMgr.Tests
 			nav.Navigate(AwNavigateType.Update);
 			Assert.Equal("00001", Query(_file, "SELECT psn_itm1_id FROM psntbl").Rows[0][0]);
 			psn.Close();
+			psn = Open("menuEditPsn_Click");
+			Assert.Equal(new object[] { "00001", "0", "0", "07" }, new[] { "comboItem1", "comboItem2", "comboItem3", "comboEditor" }
+				.Select(name => ((ComboBox)Member(psn, name)).SelectedValue));
+			psn.Close();
 
 			itm = Open("menuEditItm1_Click");
+			Assert.Equal("07", ((ComboBox)Member(itm, "comboEditor")).SelectedValue);
 			Key(itm, Keys.Home);
 			Assert.StartsWith("Confirmation|Cannot delete this data because it is used.", Answer(() => Key(itm, Keys.Delete)).Single());
 			Key(itm, Keys.End);

@@ -166,6 +166,11 @@ namespace DataMgr.Tests
 
 			Assert.Equal("Theirs", Text(psn, "textName1"));
 
+			new AwDbData(_file).Execute("UPDATE psntbl SET psn_name1 = 'Later' WHERE psn_id2 = '00001'", true);
+			Assert.Contains("Deletion is canceled and the latest data is loaded.",
+				Answer(() => Key(psn, Keys.Delete), f => f.DialogResult = DialogResult.Yes).Last());
+			Assert.Equal("Later", Text(psn, "textName1"));
+
 			new AwDbData(_file).Execute("DELETE FROM psntbl WHERE psn_id2 = '00001'", true);
 			Type((Control)Member(psn, "textName1"), "Gone");
 			Assert.StartsWith("Confirmation|Current record was deleted by an other user. Change is canceled and deleted.",

@@ -401,6 +401,8 @@ namespace DataMgr
 			comboEditor.DataSource    = dvm.CreateDataView(AppCommon.CommonDs.Tables["dtEditor"]);
 			comboEditor.ValueMember   = "itm_id2";
 			comboEditor.DisplayMember = "itm_name1";
+			// .NET pushes the current row's value again once the combo's list is set, Mono does not.
+			comboEditor.DataBindings["SelectedValue"].ReadValue();
 		}
 
 

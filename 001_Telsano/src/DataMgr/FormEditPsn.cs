@@ -932,6 +932,9 @@ namespace DataMgr
 			comboEditor.DataSource = dataViewManager1.CreateDataView(AppCommon.CommonDs.Tables["dtEditor"]);
 			comboEditor.ValueMember = "itm_id2";
 			comboEditor.DisplayMember = "itm_name1";
+			// .NET pushes the current row's value again once a combo's list is set, Mono does not.
+			foreach (ComboBox comboBox in new ComboBox[] { comboItem1, comboItem2, comboItem3, comboEditor })
+				comboBox.DataBindings["SelectedValue"].ReadValue();
 		}
 
 		/// <summary>

@@ -931,6 +931,9 @@ namespace Telsano.Data
 						MessageBoxButtons.OK, MessageBoxIcon.Information);
 
 					_dbExData.RefreshRow(PK_Value);
+					// .NET's CurrencyManager shows the reloaded row in the bound controls, Mono's does not.
+					for (int intCnt = 0; intCnt < _bmb.Bindings.Count; intCnt++)
+						_bmb.Bindings[intCnt].ReadValue();
 					returnValue = false;
 					break;
 
