@@ -158,7 +158,8 @@ namespace Jet
 		internal static SqliteConnection Open(string fileName, bool failIfMissing)
 		{
 			// Jet opens no file that holds no database; SQLite would take an empty one as a new database.
-			if (failIfMissing && File.Exists(FileName(fileName)) && new FileInfo(FileName(fileName)).Length == 0)
+			FileInfo file = new FileInfo(FileName(fileName));
+			if (failIfMissing && file.Exists && file.Length == 0)
 				throw new IOException("Unrecognized database format: " + fileName);
 			SqliteConnection connection = new SqliteConnection(ConnectionString(fileName, failIfMissing));
 			try
