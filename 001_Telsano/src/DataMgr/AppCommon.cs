@@ -98,6 +98,7 @@ namespace DataMgr
 			if (dataLastUpdatedString == CommonDataTimestamp)
 			{
 				// 共通データが変わってないので、読み込まずに戻る
+				awDbData.Close();
 				return true;
 			}
 			else
@@ -137,6 +138,7 @@ namespace DataMgr
 			}
 			else
 			{
+				CommonDataTimestamp = "";
 				return false;
 			}
 		}
