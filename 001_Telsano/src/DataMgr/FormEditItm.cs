@@ -177,6 +177,7 @@ namespace DataMgr
 			this.comboEditor.Size = new System.Drawing.Size(259, 20);
 			this.comboEditor.TabIndex = 7;
 			this.comboEditor.TabStop = false;
+			this.comboEditor.Leave += new System.EventHandler(this.comboData_Leave);
 
 			// 
 			// labelEditor
@@ -366,16 +367,15 @@ namespace DataMgr
 			dc.ColumnName = "x_itm_filter";
 			dc.DataType   = typeof(string);
 			string expr = "itm_id2";
-			expr += " + ' ' + itm_name1";
-			expr += " + ' ' + itm_sort";
-			// In a DataColumn expression a null operand makes the whole concatenation null, so a
-			// row without an editor name drops out of search matches.
-			expr += " + ' ' + x_itm_editor";
+			expr += " + ' ' + IsNull(itm_name1, '')";
+			expr += " + ' ' + IsNull(itm_sort, '')";
+			// In a DataColumn expression a null operand makes the whole concatenation null, so
+			// nullable operands are replaced with empty strings.
+			expr += " + ' ' + IsNull(x_itm_editor, '')";
 			dc.Expression = expr;
 			_dv.Table.Columns.Add(dc);
 
-			// Empty-string defaults keep new rows from holding nulls in these columns, which would
-			// blank x_itm_filter for them.
+			// Empty-string defaults keep new rows from holding nulls in these columns.
 			_dv.Table.Columns["itm_name1"].DefaultValue     = "";
 			_dv.Table.Columns["itm_name2"].DefaultValue     = "";
 			_dv.Table.Columns["itm_sort"].DefaultValue      = "";
