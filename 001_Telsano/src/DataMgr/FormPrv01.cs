@@ -181,7 +181,7 @@ namespace DataMgr {
 			DataColumn col2 = new DataColumn();
 			col2.ColumnName = "x_psn_address";
 			col2.DataType = typeof(System.String);
-			string exp2 = "psn_address1 + psn_address2";
+			string exp2 = "ISNULL(psn_address1, '') + ISNULL(psn_address2, '')";
 			col2.Expression = exp2;
 			_dbExData.View.Table.Columns.Add(col2);
 
@@ -194,22 +194,22 @@ namespace DataMgr {
 			col3.DataType = typeof(System.String);
 			string exp3 = "";
 			exp3 += "x_psn_id";
-			exp3 += " + ' ' + psn_name1";
-			exp3 += " + ' ' + psn_name2";
-			exp3 += " + ' ' + psn_zip";
-			exp3 += " + ' ' + psn_address1";
-			exp3 += " + ' ' + psn_address2";
-			exp3 += " + ' ' + psn_phone1";
-			exp3 += " + ' ' + psn_phone2";
-			exp3 += " + ' ' + psn_phone3";
-			exp3 += " + ' ' + psn_mail1";
-			exp3 += " + ' ' + psn_mail2";
-			exp3 += " + ' ' + psn_website";
-			exp3 += " + ' ' + x_psn_itm1";
-			exp3 += " + ' ' + x_psn_itm2";
-			exp3 += " + ' ' + x_psn_itm3";
-			exp3 += " + ' ' + psn_other";
-			exp3 += " + ' ' + x_psn_editor";
+			exp3 += " + ' ' + ISNULL(psn_name1, '')";
+			exp3 += " + ' ' + ISNULL(psn_name2, '')";
+			exp3 += " + ' ' + ISNULL(psn_zip, '')";
+			exp3 += " + ' ' + ISNULL(psn_address1, '')";
+			exp3 += " + ' ' + ISNULL(psn_address2, '')";
+			exp3 += " + ' ' + ISNULL(psn_phone1, '')";
+			exp3 += " + ' ' + ISNULL(psn_phone2, '')";
+			exp3 += " + ' ' + ISNULL(psn_phone3, '')";
+			exp3 += " + ' ' + ISNULL(psn_mail1, '')";
+			exp3 += " + ' ' + ISNULL(psn_mail2, '')";
+			exp3 += " + ' ' + ISNULL(psn_website, '')";
+			exp3 += " + ' ' + ISNULL(x_psn_itm1, '')";
+			exp3 += " + ' ' + ISNULL(x_psn_itm2, '')";
+			exp3 += " + ' ' + ISNULL(x_psn_itm3, '')";
+			exp3 += " + ' ' + ISNULL(psn_other, '')";
+			exp3 += " + ' ' + ISNULL(x_psn_editor, '')";
 			col3.Expression = exp3;
 			_dbExData.View.Table.Columns.Add(col3);
 
@@ -413,7 +413,11 @@ namespace DataMgr {
 			fs.RestoreSize(this);
 
 			//----- Open & create data
-			loadData();
+			if(!loadData())
+			{
+				this.BeginInvoke(new MethodInvoker(this.Close));
+				return;
+			}
 
 			//----- Create print support object
 			_printSupport = new AwDbPrintSupport(_dv, _pageRowMax, "");
