@@ -184,7 +184,7 @@ namespace DataMgr
 				// Column
 				dr.ColumnName = "x_psn_address";
 				dr.DataType = typeof(String);
-				dr.Expression = "psn_address1 + psn_address2";
+				dr.Expression = "ISNULL(psn_address1, '') + ISNULL(psn_address2, '')";
 
 				_dbExData.View.Table.Columns.Add(dr);
 			}
@@ -196,26 +196,26 @@ namespace DataMgr
 				dr.ColumnName = "x_psn_filter";
 				dr.DataType = typeof(String);
 
-				string sFilterText = "x_psn_id";
+				string sFilterText = "ISNULL(x_psn_id, '')";
 				// One space-joined string of every searchable field, so a search condition can
 				// match any field with a single column. It refers to x_psn_id, so that column must
 				// be added first.
-				sFilterText += " + ' ' + psn_name1";
-				sFilterText += " + ' ' + psn_name2";
-				sFilterText += " + ' ' + psn_zip";
-				sFilterText += " + ' ' + psn_address1";
-				sFilterText += " + ' ' + psn_address2";
-				sFilterText += " + ' ' + psn_phone1";
-				sFilterText += " + ' ' + psn_phone2";
-				sFilterText += " + ' ' + psn_phone3";
-				sFilterText += " + ' ' + psn_mail1";
-				sFilterText += " + ' ' + psn_mail2";
-				sFilterText += " + ' ' + psn_website";
-				sFilterText += " + ' ' + x_psn_itm1";
-				sFilterText += " + ' ' + x_psn_itm2";
-				sFilterText += " + ' ' + x_psn_itm3";
-				sFilterText += " + ' ' + psn_other";
-				sFilterText += " + ' ' + x_psn_editor";
+				sFilterText += " + ' ' + ISNULL(psn_name1, '')";
+				sFilterText += " + ' ' + ISNULL(psn_name2, '')";
+				sFilterText += " + ' ' + ISNULL(psn_zip, '')";
+				sFilterText += " + ' ' + ISNULL(psn_address1, '')";
+				sFilterText += " + ' ' + ISNULL(psn_address2, '')";
+				sFilterText += " + ' ' + ISNULL(psn_phone1, '')";
+				sFilterText += " + ' ' + ISNULL(psn_phone2, '')";
+				sFilterText += " + ' ' + ISNULL(psn_phone3, '')";
+				sFilterText += " + ' ' + ISNULL(psn_mail1, '')";
+				sFilterText += " + ' ' + ISNULL(psn_mail2, '')";
+				sFilterText += " + ' ' + ISNULL(psn_website, '')";
+				sFilterText += " + ' ' + ISNULL(x_psn_itm1, '')";
+				sFilterText += " + ' ' + ISNULL(x_psn_itm2, '')";
+				sFilterText += " + ' ' + ISNULL(x_psn_itm3, '')";
+				sFilterText += " + ' ' + ISNULL(psn_other, '')";
+				sFilterText += " + ' ' + ISNULL(x_psn_editor, '')";
 
 				dr.Expression = sFilterText;
 
@@ -384,9 +384,11 @@ namespace DataMgr
 			awfs.RestoreLocation(this);
 			awfs.RestoreSize(this);
 
-			// The result is ignored; if the fill fails, _dv stays null and building the print
-			// support then fails.
-			loadData();
+			if (!loadData())
+			{
+				this.BeginInvoke(new MethodInvoker(this.Close));
+				return;
+			}
 
 			// Title
 			switch (_itemGroupId)
