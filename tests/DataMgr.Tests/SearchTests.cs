@@ -51,7 +51,7 @@ namespace DataMgr.Tests
 				// Item 1 is Work, and the name is Brown or Ford.
 				Press(editor, 1, Search("awDbSearch0", "12;;2;1", "awDbSearch10", "2;Brown;-1;1", "awDbSearch11", "2;Ford;-1;1"));
 				DataView view = (DataView)Member(editor, "dv");
-				Assert.Equal("((psn_itm1_id = 00002 AND psn_name1 = 'Brown') OR (psn_itm1_id = 00002 AND psn_name1 = 'Ford'))",
+				Assert.Equal("((psn_itm1_id = '00002' AND psn_name1 = 'Brown') OR (psn_itm1_id = '00002' AND psn_name1 = 'Ford'))",
 					"(" + view.RowFilter + ")");
 				Assert.Equal(new[] {"Brown", "Ford"}, view.Cast<DataRowView>().Select(r => r["psn_name1"].ToString()));
 

@@ -88,10 +88,10 @@ namespace Telsano.Tests
 			AwDbSearch s = search();
 			s.SettingText = "2;;0;1";
 			Assert.False(s.EntryError);
-			Assert.Equal("psn_itm1_id = 00001", s.Filter);
+			Assert.Equal("psn_itm1_id = '00001'", s.Filter);
 			Assert.Equal("Abbot,Cobb", names(s.Filter));
 			s.SettingText = "2;;2;2";
-			Assert.Equal("psn_itm1_id <> 00003", s.Filter);
+			Assert.Equal("psn_itm1_id <> '00003'", s.Filter);
 			Assert.Equal("Abbot,Brown,Cobb", names(s.Filter));
 		}
 

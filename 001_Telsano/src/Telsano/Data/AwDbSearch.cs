@@ -250,8 +250,8 @@ namespace Telsano.Data
 				//	条件コンボボックスが選択されている場合
 				if(this.comboCondition.Visible == true)
 				{
-					//	条件コンボボックスがブランクの場合
-					if(this.comboCondition.Text == "")
+					//	条件コンボボックスでブランクの項目を選択している場合
+					if(this.comboCondition.Text == "" && this.comboCondition.SelectedIndex != -1)
 					{
 						//	入力エラーをオフにしておく[上の項目より優先しない]
 						entryError = false;
@@ -329,9 +329,9 @@ namespace Telsano.Data
 				{
 					if(this._comboValueMember[itemNo] != "" && this._comboDisplayMember[itemNo] != "")
 					{
-						// The combo value is put in unquoted, so it fits numeric columns as
-						// written.
-						ret = this._targetCol[itemNo] + conditionText + Convert.ToString(this.comboCondition.SelectedValue);
+						// The combo value is put in quotes with single quotes doubled, so text codes
+						// stay a literal; numeric columns convert the quoted value.
+						ret = this._targetCol[itemNo] + conditionText + "'" + Convert.ToString(this.comboCondition.SelectedValue).Replace("'", "''") + "'";
 					}
 					else
 					{
