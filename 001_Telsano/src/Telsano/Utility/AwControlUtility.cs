@@ -16,8 +16,8 @@ namespace Telsano.Utility
 		/// These rich edit messages pass a POINT by pointer in lParam, which is why apiSendMessage
 		/// takes a ref Point.
 		/// </summary>
-		private const int EM_GETSCROLLPOS	= (WM_USER + 29); // 1245
-		private const int EM_SETSCROLLPOS	= (WM_USER + 30); // 1246
+		private const int EM_GETSCROLLPOS	= (WM_USER + 221); // 1245
+		private const int EM_SETSCROLLPOS	= (WM_USER + 222); // 1246
 
 
 		private AwControlUtility()
