@@ -93,8 +93,7 @@ namespace DataMgr
             // データ展開
             if (! _dbExData.Fill(sql))
             {
-                // A failed Fill leaves _dv null; the load handler ignores this return value, and
-                // the AwDbPrintSupport it builds next is then handed that null view.
+                // A failed Fill leaves _dv null; the load handler then closes the form.
                 return false;
             }
 
@@ -110,7 +109,7 @@ namespace DataMgr
             System.Data.DataColumn column_address = new System.Data.DataColumn();
             column_address.ColumnName = "x_psn_address";
             column_address.DataType = typeof(string);
-            string expression_address = "psn_address1 + psn_address2";
+            string expression_address = "ISNULL(psn_address1, '') + ISNULL(psn_address2, '')";
             column_address.Expression = expression_address;
             _dbExData.View.Table.Columns.Add(column_address);
 
@@ -121,23 +120,23 @@ namespace DataMgr
             // This column joins every printed field into one string so a single RowFilter
             // expression can search them all; it refers to x_psn_id and the x_psn_itm and
             // x_psn_editor subquery columns, so those must exist before this column is added.
-            string expression_filter = "x_psn_id";
-            expression_filter += " + ' ' + psn_name1";
-            expression_filter += " + ' ' + psn_name2";
-            expression_filter += " + ' ' + psn_zip";
-            expression_filter += " + ' ' + psn_address1";
-            expression_filter += " + ' ' + psn_address2";
-            expression_filter += " + ' ' + psn_phone1";
-            expression_filter += " + ' ' + psn_phone2";
-            expression_filter += " + ' ' + psn_phone3";
-            expression_filter += " + ' ' + psn_mail1";
-            expression_filter += " + ' ' + psn_mail2";
-            expression_filter += " + ' ' + psn_website";
-            expression_filter += " + ' ' + x_psn_itm1";
-            expression_filter += " + ' ' + x_psn_itm2";
-            expression_filter += " + ' ' + x_psn_itm3";
-            expression_filter += " + ' ' + psn_other";
-            expression_filter += " + ' ' + x_psn_editor";
+            string expression_filter = "ISNULL(x_psn_id, '')";
+            expression_filter += " + ' ' + ISNULL(psn_name1, '')";
+            expression_filter += " + ' ' + ISNULL(psn_name2, '')";
+            expression_filter += " + ' ' + ISNULL(psn_zip, '')";
+            expression_filter += " + ' ' + ISNULL(psn_address1, '')";
+            expression_filter += " + ' ' + ISNULL(psn_address2, '')";
+            expression_filter += " + ' ' + ISNULL(psn_phone1, '')";
+            expression_filter += " + ' ' + ISNULL(psn_phone2, '')";
+            expression_filter += " + ' ' + ISNULL(psn_phone3, '')";
+            expression_filter += " + ' ' + ISNULL(psn_mail1, '')";
+            expression_filter += " + ' ' + ISNULL(psn_mail2, '')";
+            expression_filter += " + ' ' + ISNULL(psn_website, '')";
+            expression_filter += " + ' ' + ISNULL(x_psn_itm1, '')";
+            expression_filter += " + ' ' + ISNULL(x_psn_itm2, '')";
+            expression_filter += " + ' ' + ISNULL(x_psn_itm3, '')";
+            expression_filter += " + ' ' + ISNULL(psn_other, '')";
+            expression_filter += " + ' ' + ISNULL(x_psn_editor, '')";
             column_filter.Expression = expression_filter;
             _dbExData.View.Table.Columns.Add(column_filter);
 
@@ -336,7 +335,11 @@ namespace DataMgr
             formSetting.RestoreSize(this);
 
             // データ取得
-            loadData();
+            if (!loadData())
+            {
+                this.Close();
+                return;
+            }
 
             // 印刷用クラスのセット
             _printSupport = new AwDbPrintSupport(_dv, _pageRowMax, "");
