@@ -161,9 +161,9 @@ namespace Telsano.Data
 					retEntryError = true;
 				}
 				if(comboCondition.Visible){
-					if(comboCondition.Text == ""){
-						// An empty value combo clears any error from the field check above; the
-						// type check below can still set it.
+					if(comboCondition.Text == "" && comboCondition.SelectedIndex != -1){
+						// The blank item of the list (no item) is a value; with nothing picked the
+						// filter would have none, so that is an error below.
 						retEntryError = false;
 					}else if(comboCondition.SelectedIndex == -1){
 						retEntryError = true;
@@ -221,13 +221,13 @@ namespace Telsano.Data
 						break;
 				}
 
-				// Combo values are inserted unquoted, so string keys must already be valid filter
-				// literals.
+				// Combo values are put in quotes with single quotes doubled, so text codes stay a
+				// literal.
 				if(_useCombo){
 					if((_comboValueMember[itemIndex] != "") 
 						&& (_comboDisplayMember[itemIndex] != "")){
 						retFilter = _targetCol[itemIndex] + operatorText 
-							+ Convert.ToString(comboCondition.SelectedValue);
+							+ "'" + Convert.ToString(comboCondition.SelectedValue).Replace("'", "''") + "'";
 					}else{
 						errorText = "A value of the property is not right.";
 						MessageBox.Show(errorText , "Confirmation" , 
