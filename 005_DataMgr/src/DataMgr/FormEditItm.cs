@@ -69,18 +69,17 @@ namespace DataMgr
             // The filter column joins ID, name, sort text and editor with spaces, for example
             // "00012 Red R Smith", so a single search can match any of them.
             string exp = "itm_id2";    
-            exp += " + ' ' + itm_name1";
-            exp += " + ' ' + itm_sort";
-            // In a DataColumn expression, a null operand makes the whole concatenation null, so a
-            // row with no matching editor drops out of every search.
-            exp += " + ' ' + x_itm_editor";                
+            exp += " + ' ' + ISNULL(itm_name1, '')";
+            exp += " + ' ' + ISNULL(itm_sort, '')";
+            // In a DataColumn expression, a null operand makes the whole concatenation null, so
+            // nullable operands are replaced with empty strings.
+            exp += " + ' ' + ISNULL(x_itm_editor, '')";                
             dc.Expression = exp;
             _dv.Table.Columns.Add(dc);
 
             // set default values
             _dv.Table.Columns["itm_name1"].DefaultValue = "";
-            // Empty-string defaults keep new rows from holding nulls, which would also make the
-            // filter expression null.
+            // Empty-string defaults keep new rows from holding nulls.
             _dv.Table.Columns["itm_name2"].DefaultValue = "";
             _dv.Table.Columns["itm_sort"].DefaultValue = "";
             _dv.Table.Columns["itm_editor_id"].DefaultValue = "";
