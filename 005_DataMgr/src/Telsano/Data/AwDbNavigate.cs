@@ -1278,7 +1278,7 @@ namespace Telsano.Data
         {
             // Captures the row and list box state when the list box gains focus. Clicks skip this
             // capture in navigateSub1.
-            if (0 < _bmb.Count)
+            if (_bmb != null && 0 < _bmb.Count)
             {
                 _bmbCurrent = _bmb.Current;
             }
@@ -1408,7 +1408,7 @@ namespace Telsano.Data
                 {
                     i = 0;
                 }
-                else if (_bmb.Count - 1 < i)
+                else if (_bmb != null && _bmb.Count - 1 < i)
                 {
                     i = _bmb.Count - 1;
                 }
