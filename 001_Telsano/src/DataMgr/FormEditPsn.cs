@@ -834,7 +834,7 @@ namespace DataMgr
 			dataColumn2.ColumnName = "x_psn_address";
 			dataColumn2.DataType = System.Type.GetType("System.String");
 			string expression2;
-			expression2 = "psn_address1 + psn_address2";
+			expression2 = "ISNULL(psn_address1, '') + ISNULL(psn_address2, '')";
 			dataColumn2.Expression = expression2;
 			_dv.Table.Columns.Add(dataColumn2);
 
@@ -848,22 +848,22 @@ namespace DataMgr
 			// This expression refers to x_psn_id, so the x_psn_id column must already be in the
 			// table when this column is added; keep the order of the three Add calls.
 			expression3 = "x_psn_id";
-			expression3 += " + ' ' + psn_name1";
-			expression3 += " + ' ' + psn_name2";
-			expression3 += " + ' ' + psn_zip";
-			expression3 += " + ' ' + psn_address1";
-			expression3 += " + ' ' + psn_address2";
-			expression3 += " + ' ' + psn_phone1";
-			expression3 += " + ' ' + psn_phone2";
-			expression3 += " + ' ' + psn_phone3";
-			expression3 += " + ' ' + psn_mail1";
-			expression3 += " + ' ' + psn_mail2";
-			expression3 += " + ' ' + psn_website";
-			expression3 += " + ' ' + x_psn_itm1";
-			expression3 += " + ' ' + x_psn_itm2";
-			expression3 += " + ' ' + x_psn_itm3";
-			expression3 += " + ' ' + psn_other";
-			expression3 += " + ' ' + x_psn_editor";
+			expression3 += " + ' ' + ISNULL(psn_name1, '')";
+			expression3 += " + ' ' + ISNULL(psn_name2, '')";
+			expression3 += " + ' ' + ISNULL(psn_zip, '')";
+			expression3 += " + ' ' + ISNULL(psn_address1, '')";
+			expression3 += " + ' ' + ISNULL(psn_address2, '')";
+			expression3 += " + ' ' + ISNULL(psn_phone1, '')";
+			expression3 += " + ' ' + ISNULL(psn_phone2, '')";
+			expression3 += " + ' ' + ISNULL(psn_phone3, '')";
+			expression3 += " + ' ' + ISNULL(psn_mail1, '')";
+			expression3 += " + ' ' + ISNULL(psn_mail2, '')";
+			expression3 += " + ' ' + ISNULL(psn_website, '')";
+			expression3 += " + ' ' + ISNULL(x_psn_itm1, '')";
+			expression3 += " + ' ' + ISNULL(x_psn_itm2, '')";
+			expression3 += " + ' ' + ISNULL(x_psn_itm3, '')";
+			expression3 += " + ' ' + ISNULL(psn_other, '')";
+			expression3 += " + ' ' + ISNULL(x_psn_editor, '')";
 			dataColumn3.Expression = expression3;
 			_dv.Table.Columns.Add( dataColumn3 );
 

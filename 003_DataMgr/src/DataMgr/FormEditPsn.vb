@@ -64,7 +64,7 @@ Public Class FormEditPsn
         colAddress.ColumnName = "x_psn_address"
         colAddress.DataType = GetType(String)
         Dim colAddressExp As String
-        colAddressExp = "psn_address1 + psn_address2"
+        colAddressExp = "ISNULL(psn_address1, '') + ISNULL(psn_address2, '')"
         colAddress.Expression = colAddressExp
         _dv.Table.Columns.Add(colAddress)
 
@@ -76,22 +76,22 @@ Public Class FormEditPsn
         col.DataType = GetType(String)
         Dim colfilterexp As String
         colfilterexp = "x_psn_id"
-        colfilterexp &= " + ' ' + psn_name1"
-        colfilterexp &= " + ' ' + psn_name2"
-        colfilterexp &= " + ' ' + psn_zip"
-        colfilterexp &= " + ' ' + psn_address1"
-        colfilterexp &= " + ' ' + psn_address2"
-        colfilterexp &= " + ' ' + psn_phone1"
-        colfilterexp &= " + ' ' + psn_phone2"
-        colfilterexp &= " + ' ' + psn_phone3"
-        colfilterexp &= " + ' ' + psn_mail1"
-        colfilterexp &= " + ' ' + psn_mail2"
-        colfilterexp &= " + ' ' + psn_website"
-        colfilterexp &= " + ' ' + x_psn_itm1"
-        colfilterexp &= " + ' ' + x_psn_itm2"
-        colfilterexp &= " + ' ' + x_psn_itm3"
-        colfilterexp &= " + ' ' + psn_other"
-        colfilterexp &= " + ' ' + x_psn_editor"
+        colfilterexp &= " + ' ' + ISNULL(psn_name1, '')"
+        colfilterexp &= " + ' ' + ISNULL(psn_name2, '')"
+        colfilterexp &= " + ' ' + ISNULL(psn_zip, '')"
+        colfilterexp &= " + ' ' + ISNULL(psn_address1, '')"
+        colfilterexp &= " + ' ' + ISNULL(psn_address2, '')"
+        colfilterexp &= " + ' ' + ISNULL(psn_phone1, '')"
+        colfilterexp &= " + ' ' + ISNULL(psn_phone2, '')"
+        colfilterexp &= " + ' ' + ISNULL(psn_phone3, '')"
+        colfilterexp &= " + ' ' + ISNULL(psn_mail1, '')"
+        colfilterexp &= " + ' ' + ISNULL(psn_mail2, '')"
+        colfilterexp &= " + ' ' + ISNULL(psn_website, '')"
+        colfilterexp &= " + ' ' + ISNULL(x_psn_itm1, '')"
+        colfilterexp &= " + ' ' + ISNULL(x_psn_itm2, '')"
+        colfilterexp &= " + ' ' + ISNULL(x_psn_itm3, '')"
+        colfilterexp &= " + ' ' + ISNULL(psn_other, '')"
+        colfilterexp &= " + ' ' + ISNULL(x_psn_editor, '')"
         col.Expression = colfilterexp
         _dv.Table.Columns.Add(col)
 

@@ -77,7 +77,7 @@ namespace DataMgr
             column2.ColumnName = "x_psn_address";
             column2.DataType = typeof(string);
             // The two address lines are concatenated with no separator between them.
-            string expression2 = "psn_address1 + psn_address2";
+            string expression2 = "ISNULL(psn_address1, '') + ISNULL(psn_address2, '')";
             column2.Expression = expression2;
             _dv.Table.Columns.Add(column2);
 
@@ -89,24 +89,24 @@ namespace DataMgr
             // this column.
             string expression3 = "x_psn_id";
             // The terms are joined with spaces so one search string can match any field. In a
-            // DataColumn expression, a NULL term makes the whole sum NULL, and then the row can no
-            // longer be found by search.
-            expression3 += " + ' ' + psn_name1";
-            expression3 += " + ' ' + psn_name2";
-            expression3 += " + ' ' + psn_zip";
-            expression3 += " + ' ' + psn_address1";
-            expression3 += " + ' ' + psn_address2";
-            expression3 += " + ' ' + psn_phone1";
-            expression3 += " + ' ' + psn_phone2";
-            expression3 += " + ' ' + psn_phone3";
-            expression3 += " + ' ' + psn_mail1";
-            expression3 += " + ' ' + psn_mail2";
-            expression3 += " + ' ' + psn_website";
-            expression3 += " + ' ' + x_psn_itm1";
-            expression3 += " + ' ' + x_psn_itm2";
-            expression3 += " + ' ' + x_psn_itm3";
-            expression3 += " + ' ' + psn_other";
-            expression3 += " + ' ' + x_psn_editor";
+            // DataColumn expression, a NULL term makes the whole sum NULL, so each term's NULL is
+            // replaced with an empty string.
+            expression3 += " + ' ' + ISNULL(psn_name1, '')";
+            expression3 += " + ' ' + ISNULL(psn_name2, '')";
+            expression3 += " + ' ' + ISNULL(psn_zip, '')";
+            expression3 += " + ' ' + ISNULL(psn_address1, '')";
+            expression3 += " + ' ' + ISNULL(psn_address2, '')";
+            expression3 += " + ' ' + ISNULL(psn_phone1, '')";
+            expression3 += " + ' ' + ISNULL(psn_phone2, '')";
+            expression3 += " + ' ' + ISNULL(psn_phone3, '')";
+            expression3 += " + ' ' + ISNULL(psn_mail1, '')";
+            expression3 += " + ' ' + ISNULL(psn_mail2, '')";
+            expression3 += " + ' ' + ISNULL(psn_website, '')";
+            expression3 += " + ' ' + ISNULL(x_psn_itm1, '')";
+            expression3 += " + ' ' + ISNULL(x_psn_itm2, '')";
+            expression3 += " + ' ' + ISNULL(x_psn_itm3, '')";
+            expression3 += " + ' ' + ISNULL(psn_other, '')";
+            expression3 += " + ' ' + ISNULL(x_psn_editor, '')";
             column3.Expression = expression3;
             _dv.Table.Columns.Add(column3);
 

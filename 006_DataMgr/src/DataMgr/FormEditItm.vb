@@ -67,9 +67,9 @@ Public Class FormEditItm
         column.ColumnName = "x_itm_filter"
         column.DataType = GetType(System.String)
         Dim strExpression As String = "itm_id2"
-        strExpression += " + ' ' + itm_name1"
-        strExpression += " + ' ' + itm_sort"
-        strExpression += " + ' ' + x_itm_editor"
+        strExpression += " + ' ' + ISNULL(itm_name1, '')"
+        strExpression += " + ' ' + ISNULL(itm_sort, '')"
+        strExpression += " + ' ' + ISNULL(x_itm_editor, '')"
         column.Expression = strExpression
         ' The filter column must exist before SearchColName names it below.
         _dv.Table.Columns.Add(column)

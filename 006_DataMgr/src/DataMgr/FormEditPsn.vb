@@ -55,7 +55,7 @@ Public Class FormEditPsn
         colAddress = New DataColumn()
         colAddress.ColumnName = "x_psn_address"
         colAddress.DataType = GetType(String)
-        colAddress.Expression = "psn_address1 + psn_address2"
+        colAddress.Expression = "ISNULL(psn_address1, '') + ISNULL(psn_address2, '')"
         _dv.Table.Columns.Add(colAddress)
 
         Dim colFilter As DataColumn
@@ -65,22 +65,22 @@ Public Class FormEditPsn
         Dim exp As String
         ' x_psn_id must already be in the table, because this expression refers to it by name.
         exp = "x_psn_id"
-        exp &= " + ' ' + psn_name1"
-        exp &= " + ' ' + psn_name2"
-        exp &= " + ' ' + psn_zip"
-        exp &= " + ' ' + psn_address1"
-        exp &= " + ' ' + psn_address2"
-        exp &= " + ' ' + psn_phone1"
-        exp &= " + ' ' + psn_phone2"
-        exp &= " + ' ' + psn_phone3"
-        exp &= " + ' ' + psn_mail1"
-        exp &= " + ' ' + psn_mail2"
-        exp &= " + ' ' + psn_website"
-        exp &= " + ' ' + x_psn_itm1"
-        exp &= " + ' ' + x_psn_itm2"
-        exp &= " + ' ' + x_psn_itm3"
-        exp &= " + ' ' + psn_other"
-        exp &= " + ' ' + x_psn_editor"
+        exp &= " + ' ' + ISNULL(psn_name1, '')"
+        exp &= " + ' ' + ISNULL(psn_name2, '')"
+        exp &= " + ' ' + ISNULL(psn_zip, '')"
+        exp &= " + ' ' + ISNULL(psn_address1, '')"
+        exp &= " + ' ' + ISNULL(psn_address2, '')"
+        exp &= " + ' ' + ISNULL(psn_phone1, '')"
+        exp &= " + ' ' + ISNULL(psn_phone2, '')"
+        exp &= " + ' ' + ISNULL(psn_phone3, '')"
+        exp &= " + ' ' + ISNULL(psn_mail1, '')"
+        exp &= " + ' ' + ISNULL(psn_mail2, '')"
+        exp &= " + ' ' + ISNULL(psn_website, '')"
+        exp &= " + ' ' + ISNULL(x_psn_itm1, '')"
+        exp &= " + ' ' + ISNULL(x_psn_itm2, '')"
+        exp &= " + ' ' + ISNULL(x_psn_itm3, '')"
+        exp &= " + ' ' + ISNULL(psn_other, '')"
+        exp &= " + ' ' + ISNULL(x_psn_editor, '')"
         colFilter.Expression = exp
         _dv.Table.Columns.Add(colFilter)
 
