@@ -93,7 +93,7 @@ Public Class FormPrv01
         col.ColumnName = "x_psn_address"
         col.DataType = GetType(System.String)
         ' The two address parts are joined with no separator.
-        strExpression = "psn_address1 + psn_address2"
+        strExpression = "ISNULL(psn_address1, '') + ISNULL(psn_address2, '')"
         col.Expression = strExpression
         _dbExData.View.Table.Columns.Add(col)
 
@@ -105,22 +105,22 @@ Public Class FormPrv01
         ' This column refers to x_psn_id, which is also an expression column. x_psn_id must be
         ' added to the table before this one.
         strExpression = "x_psn_id"
-        strExpression = strExpression & " + ' ' + psn_name1"
-        strExpression = strExpression & " + ' ' + psn_name2"
-        strExpression = strExpression & " + ' ' + psn_zip"
-        strExpression = strExpression & " + ' ' + psn_address1"
-        strExpression = strExpression & " + ' ' + psn_address2"
-        strExpression = strExpression & " + ' ' + psn_phone1"
-        strExpression = strExpression & " + ' ' + psn_phone2"
-        strExpression = strExpression & " + ' ' + psn_phone3"
-        strExpression = strExpression & " + ' ' + psn_mail1"
-        strExpression = strExpression & " + ' ' + psn_mail2"
-        strExpression = strExpression & " + ' ' + psn_website"
-        strExpression = strExpression & " + ' ' + x_psn_itm1"
-        strExpression = strExpression & " + ' ' + x_psn_itm2"
-        strExpression = strExpression & " + ' ' + x_psn_itm3"
-        strExpression = strExpression & " + ' ' + psn_other"
-        strExpression = strExpression & " + ' ' + x_psn_editor"
+        strExpression = strExpression & " + ' ' + ISNULL(psn_name1, '')"
+        strExpression = strExpression & " + ' ' + ISNULL(psn_name2, '')"
+        strExpression = strExpression & " + ' ' + ISNULL(psn_zip, '')"
+        strExpression = strExpression & " + ' ' + ISNULL(psn_address1, '')"
+        strExpression = strExpression & " + ' ' + ISNULL(psn_address2, '')"
+        strExpression = strExpression & " + ' ' + ISNULL(psn_phone1, '')"
+        strExpression = strExpression & " + ' ' + ISNULL(psn_phone2, '')"
+        strExpression = strExpression & " + ' ' + ISNULL(psn_phone3, '')"
+        strExpression = strExpression & " + ' ' + ISNULL(psn_mail1, '')"
+        strExpression = strExpression & " + ' ' + ISNULL(psn_mail2, '')"
+        strExpression = strExpression & " + ' ' + ISNULL(psn_website, '')"
+        strExpression = strExpression & " + ' ' + ISNULL(x_psn_itm1, '')"
+        strExpression = strExpression & " + ' ' + ISNULL(x_psn_itm2, '')"
+        strExpression = strExpression & " + ' ' + ISNULL(x_psn_itm3, '')"
+        strExpression = strExpression & " + ' ' + ISNULL(psn_other, '')"
+        strExpression = strExpression & " + ' ' + ISNULL(x_psn_editor, '')"
         col.Expression = strExpression
         _dbExData.View.Table.Columns.Add(col)
 
@@ -518,7 +518,10 @@ Public Class FormPrv01
         formSetting.RestoreSize(Me)
 
         ' Load all data.
-        loadData()
+        If Not loadData() Then
+            Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
+            Exit Sub
+        End If
 
         ' Setup print surppoer.
         _printSupport = New Telsano.Data.AwDbPrintSupport(_dv, _pageRowMax, "")

@@ -81,7 +81,7 @@ Public Class FormPrv02
             .ColumnName = "x_psn_address"
             .DataType = GetType(System.String)
             Dim expression As String
-            expression = "psn_address1 + psn_address2"
+            expression = "ISNULL(psn_address1, '') + ISNULL(psn_address2, '')"
             .Expression = expression
         End With
         _dbExData.View.Table.Columns.Add(columnAddress)
@@ -94,22 +94,22 @@ Public Class FormPrv02
             .DataType = GetType(System.String)
             Dim expression As String
             expression = "x_psn_id"
-            expression += " + ' ' + psn_name1"
-            expression += " + ' ' + psn_name2"
-            expression += " + ' ' + psn_zip"
-            expression += " + ' ' + psn_address1"
-            expression += " + ' ' + psn_address2"
-            expression += " + ' ' + psn_phone1"
-            expression += " + ' ' + psn_phone2"
-            expression += " + ' ' + psn_phone3"
-            expression += " + ' ' + psn_mail1"
-            expression += " + ' ' + psn_mail2"
-            expression += " + ' ' + psn_website"
-            expression += " + ' ' + x_psn_itm1"
-            expression += " + ' ' + x_psn_itm2"
-            expression += " + ' ' + x_psn_itm3"
-            expression += " + ' ' + psn_other"
-            expression += " + ' ' + x_psn_editor"
+            expression += " + ' ' + ISNULL(psn_name1, '')"
+            expression += " + ' ' + ISNULL(psn_name2, '')"
+            expression += " + ' ' + ISNULL(psn_zip, '')"
+            expression += " + ' ' + ISNULL(psn_address1, '')"
+            expression += " + ' ' + ISNULL(psn_address2, '')"
+            expression += " + ' ' + ISNULL(psn_phone1, '')"
+            expression += " + ' ' + ISNULL(psn_phone2, '')"
+            expression += " + ' ' + ISNULL(psn_phone3, '')"
+            expression += " + ' ' + ISNULL(psn_mail1, '')"
+            expression += " + ' ' + ISNULL(psn_mail2, '')"
+            expression += " + ' ' + ISNULL(psn_website, '')"
+            expression += " + ' ' + ISNULL(x_psn_itm1, '')"
+            expression += " + ' ' + ISNULL(x_psn_itm2, '')"
+            expression += " + ' ' + ISNULL(x_psn_itm3, '')"
+            expression += " + ' ' + ISNULL(psn_other, '')"
+            expression += " + ' ' + ISNULL(x_psn_editor, '')"
             .Expression = expression
         End With
         _dbExData.View.Table.Columns.Add(columnFilter)
@@ -278,7 +278,10 @@ Public Class FormPrv02
         formSetting.RestoreSize(Me)
 
         'Load data.
-        loadData()
+        If Not loadData() Then
+            Me.BeginInvoke(New MethodInvoker(AddressOf Me.Close))
+            Exit Sub
+        End If
 
         ' Me.Text also becomes the printed headline in drawDocument.
         Select Case _itemGroupId
