@@ -128,7 +128,7 @@ Namespace Telsano.Data
                 End If
 
                 If comboCondition.Visible = TRUE_CONST Then
-                    If comboCondition.Text = "" Then
+                    If comboCondition.Text = "" And comboCondition.SelectedIndex <> -1 Then
                         entryError = False
                     ElseIf comboCondition.SelectedIndex = -1 Then
                         entryError = True
@@ -188,7 +188,7 @@ Namespace Telsano.Data
                         _comboDisplayMember(itemIndex) <> "" Then
                         filter = _targetCol(itemIndex) & _
                                     comparisonOperator & _
-                                    Convert.ToString(comboCondition.SelectedValue)
+                                    "'" & Convert.ToString(comboCondition.SelectedValue).Replace("'", "''") & "'"
                     Else
                         mess = "A value of the property is not right."
                         MessageBox.Show(mess, "Confirmation", MessageBoxButtons.OK, MessageBoxIcon.Information)
