@@ -1259,7 +1259,7 @@ namespace Telsano.Data
 		private void navigateListBox_Enter(object sender, EventArgs e)
 		{
 			// Back up
-			if (0 < _bmb.Count)
+			if (_bmb != null && 0 < _bmb.Count)
 				_bmbCurrent = _bmb.Current;
 			else
 				_bmbCurrent = null;
@@ -1368,7 +1368,7 @@ namespace Telsano.Data
 				// list.
 				if (index < 0)
 					index = 0;
-				else if (_bmb.Count - 1 < index)
+				else if (_bmb != null && _bmb.Count - 1 < index)
 					index = _bmb.Count - 1;
 				_navigateListBox.TopIndex = index;
 			}

@@ -1206,7 +1206,7 @@ Namespace Telsano.Data
 
             ' The current row and list indices are captured before a click changes them.
             ' navigateSub2 compares against this row, and a conflict restores these indices.
-            If 0 < _bmb.Count Then
+            If _bmb IsNot Nothing AndAlso 0 < _bmb.Count Then
                 _bmbCurrent = _bmb.Current
             Else
                 _bmbCurrent = Nothing
@@ -1320,7 +1320,7 @@ Namespace Telsano.Data
                 ' manager at the high end.
                 If amount < 0 Then
                     amount = 0
-                ElseIf _bmb.Count - 1 < amount Then
+                ElseIf _bmb IsNot Nothing AndAlso _bmb.Count - 1 < amount Then
                     amount = _bmb.Count - 1
                 End If
                 _navigateListBox.TopIndex = amount

@@ -910,7 +910,7 @@ Partial Public Class AwDbNavigate
     End Sub
 
     Private Sub navigateListBox_Enter(ByVal sender As Object, ByVal e As System.EventArgs)
-        If 0 < _bmb.Count Then
+        If _bmb IsNot Nothing AndAlso 0 < _bmb.Count Then
             ' Runs before the click changes the selection, so the snapshot describes the row that
             ' is about to be saved.
             _bmbCurrent = _bmb.Current
@@ -991,7 +991,7 @@ Partial Public Class AwDbNavigate
             topIndex -= (e.Delta \ 120) * 3
             If topIndex < 0 Then
                 topIndex = 0
-            ElseIf _bmb.Count - 1 < topIndex Then
+            ElseIf _bmb IsNot Nothing AndAlso _bmb.Count - 1 < topIndex Then
                 topIndex = _bmb.Count - 1
             End If
             _navigateListBox.TopIndex = topIndex
