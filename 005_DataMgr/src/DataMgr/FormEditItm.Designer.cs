@@ -99,6 +99,7 @@ namespace DataMgr
             this.comboEditor.Size = new System.Drawing.Size(260, 20);
             this.comboEditor.TabIndex = 7;
             this.comboEditor.TabStop = false;
+            this.comboEditor.Leave += new System.EventHandler(this.comboData_Leave);
             // 
             // labelEditor
             // 

@@ -108,6 +108,7 @@ Partial Class FormEditItm
         Me.comboEditor.Size = New System.Drawing.Size(260, 20)
         Me.comboEditor.TabIndex = 7
         Me.comboEditor.TabStop = False
+        AddHandler Me.comboEditor.Leave, AddressOf Me.comboData_Leave
         '
         'labelEditor
         '
