@@ -193,6 +193,15 @@ namespace DataMgr.Tests
 					Assert.Empty(drawn);
 					Assert.Equal("0 / 0", preview.Controls.OfType<ToolStrip>().Single().Items[2].Text);
 				}
+
+				// A data file that cannot be read any more: the previews close again.
+				System.IO.File.WriteAllText(AppCommon.SrcFileName, "not a data file");
+				foreach (Form f in main.MdiChildren) f.Close();
+				foreach (string handler in new[] {"menuPreview01_Click", "menuPreview04_Click"})
+				{
+					Answer(() => { Call(main, handler, main, EventArgs.Empty); Application.DoEvents(); });
+					Assert.Empty(main.MdiChildren);
+				}
 			}
 			finally
 			{

@@ -48,6 +48,13 @@ namespace DataMgr.Tests
 			{
 				OpenSevenPersons();
 				Form editor = Open(main, "menuEditPsn_Click");
+				// The persons' empty fields are null: the quick search and the Address item still find them.
+				AwDbNavigate nav = (AwDbNavigate)Member(editor, "awDbNavigate1");
+				nav.SearchDisplayText = "Ford";
+				EditPsnTests.Click(nav, "toolBar3", 0);
+				Assert.Equal("1", nav.RowCountDisplayText);
+				Press(editor, 1, Search("awDbSearch0", "5;Oak;-1;3"));
+				Assert.Equal(2, ((DataView)Member(editor, "dv")).Count);
 				// Item 1 is Work, and the name is Brown or Ford.
 				Press(editor, 1, Search("awDbSearch0", "12;;2;1", "awDbSearch10", "2;Brown;-1;1", "awDbSearch11", "2;Ford;-1;1"));
 				DataView view = (DataView)Member(editor, "dv");
@@ -101,14 +108,21 @@ namespace DataMgr.Tests
 			data.View.RowFilter = "psn_name1 = 'Abbot'";
 			FormDlgSearch dlg = new FormDlgSearch(data);
 			dlg.Show();
-			// A name without a type.
-			((AwDbSearch)Member(dlg, "awDbSearch4")).SettingText = "2;Brown;-1;-1";
-			dlg.DialogResult = DialogResult.OK;
-			CancelEventArgs closing = new CancelEventArgs();
-			List<string> seen = Answer(() => Call(dlg, "FormDlgSearch_Closing", dlg, closing));
-			Assert.StartsWith("Confirmation|Entered search conditions are not right.", Assert.Single(seen));
-			Assert.True(closing.Cancel);
-			Assert.Equal("psn_name1 = 'Abbot'", data.View.RowFilter);
+			// A name without a type, and Item 1 with no value picked.
+			foreach (string row in new[] {"2;Brown;-1;-1", "12;;-1;1"})
+			{
+				((AwDbSearch)Member(dlg, "awDbSearch4")).SettingText = row;
+				dlg.DialogResult = DialogResult.OK;
+				CancelEventArgs closing = new CancelEventArgs();
+				List<string> seen = Answer(() => Call(dlg, "FormDlgSearch_Closing", dlg, closing));
+				Assert.StartsWith("Confirmation|Entered search conditions are not right.", Assert.Single(seen));
+				Assert.True(closing.Cancel);
+				Assert.Equal("psn_name1 = 'Abbot'", data.View.RowFilter);
+			}
+			// The blank item (no Item 1) is a value.
+			Search("awDbSearch4", "12;;0;1")(dlg);
+			Assert.Empty(Answer(() => Call(dlg, "FormDlgSearch_Closing", dlg, new CancelEventArgs())));
+			Assert.Equal("(psn_itm1_id = '0')", data.View.RowFilter);
 			dlg.Dispose();
 		}
 
