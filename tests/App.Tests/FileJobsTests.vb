@@ -1,5 +1,5 @@
 ''' <summary>
-'''   The File menu's data-file jobs (J2-J7) through FormMain's menu items, each modal window answered in
+'''   The File menu's data-file jobs through FormMain's menu items, each modal window answered in
 '''   turn from a timer: a path for a file dialog, a button's text for a message box, or a login.
 '''   With no entry assembly Mono names the calling assembly's product: FormMain's is "Data Manager".
 ''' </summary>

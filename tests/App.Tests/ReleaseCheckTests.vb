@@ -1,5 +1,5 @@
 ''' <summary>
-'''   J12 behind the Standard edition's check: FormMain's Help › Check Latest Release handler (its menu
+'''   Behind the Standard edition's check: FormMain's Help › Check Latest Release handler (its menu
 '''   stays disabled) against the release-info stand-in server, which the handler's HttpWebRequest
 '''   reaches through http_proxy (set for this process before its first request; Mono reads it then).
 ''' </summary>

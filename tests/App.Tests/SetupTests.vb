@@ -1,5 +1,5 @@
 ''' <summary>
-'''   J17 and J18: Setup › Editor and Setup › Password from FormMain's menu handlers on a new data file
+'''   Setup › Editor and Setup › Password from FormMain's menu handlers on a new data file
 '''   opened by editor 07 as Administrator.
 ''' </summary>
 Public Class SetupTests

@@ -10,7 +10,7 @@ using static DataMgr.Tests.TestSupport;
 namespace DataMgr.Tests
 {
 	/// <summary>
-	/// J16: Edit › Item 1 Data opened by FormMain's menu handler (editor 07, Administrator), and its items
+	/// Edit › Item 1 Data opened by FormMain's menu handler (editor 07, Administrator), and its items
 	/// in the person editor's combo.
 	/// </summary>
 	public class EditItmTests : IDisposable

@@ -12,7 +12,7 @@ using static DataMgr.Tests.TestSupport;
 namespace DataMgr.Tests
 {
 	/// <summary>
-	/// J13-J15: Edit › Personal Data opened by FormMain's menu handler on a new data file (editor 07,
+	/// Edit › Personal Data opened by FormMain's menu handler on a new data file (editor 07,
 	/// Administrator), driven through its navigator, shortcut keys and buttons.
 	/// </summary>
 	public class EditPsnTests : IDisposable

@@ -14,7 +14,7 @@ using static DataMgr.Tests.TestSupport;
 namespace DataMgr.Tests
 {
 	/// <summary>
-	/// J19 behind the Standard edition's check: FormMain's Preview handlers (their menus stay disabled)
+	/// Behind the Standard edition's check: FormMain's Preview handlers (their menus stay disabled)
 	/// open FormPrv01 (five person cards a page) and FormPrv02 (a list a page per item), which page,
 	/// zoom and print through AwPrintPreview.
 	/// </summary>

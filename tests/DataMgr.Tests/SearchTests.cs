@@ -13,7 +13,7 @@ using static DataMgr.Tests.TestSupport;
 namespace DataMgr.Tests
 {
 	/// <summary>
-	/// J20 behind the Standard edition's check: FormDlgSearch from the person editor's and the previews'
+	/// Behind the Standard edition's check: FormDlgSearch from the person editor's and the previews'
 	/// Search buttons; the filter of its twenty AwDbSearch rows reaches the view and the paging.
 	/// A row's setting text is "item;text;list value;type": items 1 ID, 2 Name, .. 12 Item 1; list
 	/// values from 0, the new file's blank item (id 0) first; types 1 Match, 2 Not Match, 3 Include.

@@ -5,7 +5,7 @@ using Xunit;
 namespace Telsano.Tests
 {
 	/// <summary>
-	/// The paging rules the previews rest on (J19): FormPrv01 builds 5 cards a page with no grouping,
+	/// The paging rules the previews rest on: FormPrv01 builds 5 cards a page with no grouping,
 	/// FormPrv02 50 rows a page grouped by x_psn_itm1/2/3, a new page for each item.
 	/// </summary>
 	public class AwDbPrintSupportTests

@@ -6,7 +6,7 @@ using Xunit;
 namespace Telsano.Tests
 {
 	/// <summary>
-	/// The search row FormDlgSearch shows twenty of (J20): the RowFilter it builds for each
+	/// The search row FormDlgSearch shows twenty of: the RowFilter it builds for each
 	/// comparison type, the entry error behind "Entered search conditions are not right.", and the
 	/// setting text the twenty memories are saved in.
 	/// </summary>
