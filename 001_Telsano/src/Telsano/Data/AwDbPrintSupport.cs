@@ -208,11 +208,11 @@ namespace Telsano.Data
 						pageRowCount = 1;
 
 						//	配列を１つ増やす
-						this._pageRowCount = (int[])AwArrayConvert.ConvertArrayLength(this._pageRowCount, pageIndex + 1);
+						this._pageRowCount = AwArrayConvert.ConvertArrayLength(this._pageRowCount, pageIndex + 1);
 						// Only these three arrays grow here; the in-group arrays are sized once
 						// the page count is known.
-						this._pageFirstRowIndex = (int[])AwArrayConvert.ConvertArrayLength(this._pageFirstRowIndex, pageIndex + 1);
-						this._pageGroupingValue = (Object[])AwArrayConvert.ConvertArrayLength(this._pageGroupingValue, pageIndex + 1);
+						this._pageFirstRowIndex = AwArrayConvert.ConvertArrayLength(this._pageFirstRowIndex, pageIndex + 1);
+						this._pageGroupingValue = AwArrayConvert.ConvertArrayLength(this._pageGroupingValue, pageIndex + 1);
 					}
 				}
 				//	ページ行数が最大値以上の場合
@@ -240,9 +240,9 @@ namespace Telsano.Data
 					pageRowCount = 1;
 
 					//	配列を１つ増やす
-					this._pageRowCount = (int[])AwArrayConvert.ConvertArrayLength(this._pageRowCount, pageIndex + 1);
-					this._pageFirstRowIndex = (int[])AwArrayConvert.ConvertArrayLength(this._pageFirstRowIndex, pageIndex + 1);
-					this._pageGroupingValue = (Object[])AwArrayConvert.ConvertArrayLength(this._pageGroupingValue, pageIndex + 1);
+					this._pageRowCount = AwArrayConvert.ConvertArrayLength(this._pageRowCount, pageIndex + 1);
+					this._pageFirstRowIndex = AwArrayConvert.ConvertArrayLength(this._pageFirstRowIndex, pageIndex + 1);
+					this._pageGroupingValue = AwArrayConvert.ConvertArrayLength(this._pageGroupingValue, pageIndex + 1);
 				}
 			}
 
