@@ -338,8 +338,7 @@ namespace Telsano.Data
 			try
 			{
 				AwDao dao = new AwDao();
-				string[] pkColsName = dao.GetUnSystemFields(_srcFileName, _srcTableName, false);
-				_dbExData.EditColsName = pkColsName;
+				_dbExData.EditColsName = dao.GetUnSystemFields(_srcFileName, _srcTableName, false);
 			}
 			catch
 			{
