@@ -17,7 +17,7 @@ namespace DataMgr
 		private void InitializeComponent()
 		{
 			this.components = new System.ComponentModel.Container();
-			System.Resources.ResourceManager wr = new System.Resources.ResourceManager(typeof(FormPrv02));
+			System.Resources.ResourceManager resources = new System.Resources.ResourceManager(typeof(FormPrv02));
 			this.awPrintPreview1 = new Telsano.PrintPreview.AwPrintPreview();
 			this.panelToolBar = new System.Windows.Forms.Panel();
 			this.toolBar1 = new System.Windows.Forms.ToolBar();
@@ -75,7 +75,7 @@ namespace DataMgr
 			// 
 			this.imageList1.ColorDepth = System.Windows.Forms.ColorDepth.Depth32Bit;
 			this.imageList1.ImageSize = new System.Drawing.Size(16, 16);
-			this.imageList1.ImageStream = ((System.Windows.Forms.ImageListStreamer)(wr.GetObject("imageList1.ImageStream")));
+			this.imageList1.ImageStream = ((System.Windows.Forms.ImageListStreamer)(resources.GetObject("imageList1.ImageStream")));
 			this.imageList1.TransparentColor = System.Drawing.Color.Transparent;
 			// 
 			// FormPrv02
@@ -86,7 +86,7 @@ namespace DataMgr
 			this.Controls.AddRange(new System.Windows.Forms.Control[] {
 																		  this.panelToolBar,
 																		  this.awPrintPreview1});
-			this.Icon = ((System.Drawing.Icon)(wr.GetObject("$this.Icon")));
+			this.Icon = ((System.Drawing.Icon)(resources.GetObject("$this.Icon")));
 			this.Name = "FormPrv02";
 			this.ShowInTaskbar = false;
 			this.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen;

@@ -23,10 +23,10 @@ namespace DataMgr
 		/// </summary>
 		private void InitializeComponent()
 		{
-			System.Resources.ResourceManager wr = new System.Resources.ResourceManager(typeof(FormSplash));
+			System.Resources.ResourceManager resources = new System.Resources.ResourceManager(typeof(FormSplash));
 			this.AutoScale = false;
 			this.AutoScaleBaseSize = new System.Drawing.Size(5, 12);
-			this.BackgroundImage = ((System.Drawing.Image)(wr.GetObject("$this.BackgroundImage")));
+			this.BackgroundImage = ((System.Drawing.Image)(resources.GetObject("$this.BackgroundImage")));
 			this.ClientSize = new System.Drawing.Size(400, 300);
 			this.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None;
 			this.Name = "FormSplash";
