@@ -17,8 +17,8 @@ Public Class FormDlgSetupEditor
         Handles MyBase.Load
 
         Dim tgs As New System.Windows.Forms.DataGridTableStyle
-        Dim tcName As New System.Windows.Forms.DataGridTextBoxColumn
-        Dim tcTaish As New System.Windows.Forms.DataGridTextBoxColumn
+        Dim tcId As New System.Windows.Forms.DataGridTextBoxColumn
+        Dim tcEditorName As New System.Windows.Forms.DataGridTextBoxColumn
         Dim dao As New Telsano.Data.AwDao
         Dim sqlstr As String
         Dim fields() As String
@@ -42,19 +42,19 @@ Public Class FormDlgSetupEditor
         tgs.RowHeadersVisible = False
         tgs.AllowSorting = False
 
-        tcName.MappingName = "itm_id2"
-        tcTaish.MappingName = "itm_name1"
+        tcId.MappingName = "itm_id2"
+        tcEditorName.MappingName = "itm_name1"
 
-        tcName.HeaderText = "ID"
-        tcTaish.HeaderText = "Editor Name"
+        tcId.HeaderText = "ID"
+        tcEditorName.HeaderText = "Editor Name"
 
-        tcName.Width = 50
-        tcTaish.Width = 200
-        tcName.ReadOnly = True
-        tcTaish.ReadOnly = False
+        tcId.Width = 50
+        tcEditorName.Width = 200
+        tcId.ReadOnly = True
+        tcEditorName.ReadOnly = False
 
-        tgs.GridColumnStyles.Add(tcName)
-        tgs.GridColumnStyles.Add(tcTaish)
+        tgs.GridColumnStyles.Add(tcId)
+        tgs.GridColumnStyles.Add(tcEditorName)
 
         dataGrid1.TableStyles.Add(tgs)
 
