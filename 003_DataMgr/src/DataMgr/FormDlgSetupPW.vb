@@ -45,7 +45,6 @@ Public Class FormDlgSetupPW
         Dim pw As String
         Dim pwVerify As Boolean = False
         Dim resp As DialogResult
-        Dim currentLoginIsGeneralMode As Boolean = True
 
         ' Checks run in Closing so e.Cancel can keep the dialog open; Cancel closes without any
         ' check.
@@ -55,9 +54,8 @@ Public Class FormDlgSetupPW
             newPW2 = Me.textNewPassword2.Text
             pwVerify = False
 
-            ' currentLoginIsGeneralMode is always True, so this picks the general password when
-            ' radioMode1 is checked.
-            If Me.radioMode1.Checked = currentLoginIsGeneralMode Then
+            ' The general password when radioMode1 is checked, else the administrator's.
+            If Me.radioMode1.Checked Then
                 pw = _generalPassword
             Else
                 pw = _adminPassword
@@ -90,7 +88,7 @@ Public Class FormDlgSetupPW
             End If
 
             If pwVerify Then
-                If Me.radioMode1.Checked = currentLoginIsGeneralMode Then
+                If Me.radioMode1.Checked Then
                     _generalNewPassword = newPW1
                 Else
                     _adminNewPassword = newPW1
