@@ -279,35 +279,35 @@ namespace DataMgr
 			sfRight.FormatFlags = StringFormatFlags.NoWrap;
 			sfMulti.FormatFlags = StringFormatFlags.LineLimit;
 
-			float y;
-			float x1;
-			float dx;
+			float pageHeight;
+			float bodyTop;
+			float bottomMargin;
 
 			// Page height in millimetres, assuming A4 portrait.
-			y = 297;
+			pageHeight = 297;
 
-			x1 = 42;
-			dx = 18;
+			bodyTop = 42;
+			bottomMargin = 18;
 
-			float w;
+			float bodyHeight;
 
 			// Rows share what is left after the top margin and bottom space: 297 - 42 - 18 = 237,
 			// so 50 rows give 4.74 each.
-			w = y - x1 - dx;
+			bodyHeight = pageHeight - bodyTop - bottomMargin;
 
 			// ########################################
 
 			float h;
 
-			h = w / _pageRowMax;
+			h = bodyHeight / _pageRowMax;
 
-			// Index 0 is unused; row i (1-based) starts at awY[i].
-			float[] awY = new float[_pageRowMax + 1];
+			// Index 0 is unused; row i (1-based) starts at rowPosY[i].
+			float[] rowPosY = new float[_pageRowMax + 1];
 
 			for (int i = 1 ; i <= _pageRowMax ; i++)
 			{
 				// Row 1 starts at 42, just under the header cell that begins at 37.
-				awY[i] = x1 + h * (i - 1);
+				rowPosY[i] = bodyTop + h * (i - 1);
 			}
 
 			// ########################################
@@ -321,7 +321,7 @@ namespace DataMgr
 			// horizontal line
 			for (int i = 1 ; i <= _pageRowMax ; i++)
 			{
-				e.Graphics.DrawLine(p1, 15, awY[i], 195, awY[i]); 
+				e.Graphics.DrawLine(p1, 15, rowPosY[i], 195, rowPosY[i]); 
 			}
 
 			// vertical line
@@ -355,16 +355,16 @@ namespace DataMgr
 			for (int i = 1; i <= rows; i++)
 			{
 				str = _dv[ix]["x_psn_id"].ToString();
-				e.Graphics.DrawString(str, new Font("Arial", 9), Brushes.Black, new RectangleF(17, awY[i] + 1, 18, 5), sfLeft);
+				e.Graphics.DrawString(str, new Font("Arial", 9), Brushes.Black, new RectangleF(17, rowPosY[i] + 1, 18, 5), sfLeft);
 
 				str = _dv[ix]["psn_name1"].ToString();
-				e.Graphics.DrawString(str, new Font("Arial", 9), Brushes.Black, new RectangleF(37, awY[i] + 1, 38, 5), sfLeft);
+				e.Graphics.DrawString(str, new Font("Arial", 9), Brushes.Black, new RectangleF(37, rowPosY[i] + 1, 38, 5), sfLeft);
 
 				str = "" + _dv[ix]["psn_zip"].ToString();
-				e.Graphics.DrawString(str, new Font("Arial", 9), Brushes.Black, new RectangleF(77, awY[i] + 1, 23, 5), sfLeft);
+				e.Graphics.DrawString(str, new Font("Arial", 9), Brushes.Black, new RectangleF(77, rowPosY[i] + 1, 23, 5), sfLeft);
 
 				str = _dv[ix]["psn_address1"].ToString() + " " + _dv[ix]["psn_address2"].ToString();
-				e.Graphics.DrawString(str, new Font("Arial", 9), Brushes.Black, new RectangleF(102, awY[i] + 1, 93, 5), sfLeft);
+				e.Graphics.DrawString(str, new Font("Arial", 9), Brushes.Black, new RectangleF(102, rowPosY[i] + 1, 93, 5), sfLeft);
 
 				++ix;
 			}
