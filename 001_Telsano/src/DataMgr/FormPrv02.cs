@@ -166,35 +166,35 @@ namespace DataMgr
 			// ##################################################
 
 			{
-				System.Data.DataColumn dr = new System.Data.DataColumn();
+				System.Data.DataColumn dc = new System.Data.DataColumn();
     
 				// Column
-				dr.ColumnName = "x_psn_id";
-				dr.DataType = typeof(String);
+				dc.ColumnName = "x_psn_id";
+				dc.DataType = typeof(String);
 				// Built as an expression column so it follows each row; e.g. psn_id1 "12" and
 				// psn_id2 "3" give "12-3".
-				dr.Expression = "psn_id1 + '-' + psn_id2";
+				dc.Expression = "psn_id1 + '-' + psn_id2";
 
-				_dbExData.View.Table.Columns.Add(dr);
+				_dbExData.View.Table.Columns.Add(dc);
 			}
 
 			{
-				System.Data.DataColumn dr = new System.Data.DataColumn();
+				System.Data.DataColumn dc = new System.Data.DataColumn();
     
 				// Column
-				dr.ColumnName = "x_psn_address";
-				dr.DataType = typeof(String);
-				dr.Expression = "ISNULL(psn_address1, '') + ISNULL(psn_address2, '')";
+				dc.ColumnName = "x_psn_address";
+				dc.DataType = typeof(String);
+				dc.Expression = "ISNULL(psn_address1, '') + ISNULL(psn_address2, '')";
 
-				_dbExData.View.Table.Columns.Add(dr);
+				_dbExData.View.Table.Columns.Add(dc);
 			}
 
 			{
-				System.Data.DataColumn dr = new System.Data.DataColumn();
+				System.Data.DataColumn dc = new System.Data.DataColumn();
     
 				// Column
-				dr.ColumnName = "x_psn_filter";
-				dr.DataType = typeof(String);
+				dc.ColumnName = "x_psn_filter";
+				dc.DataType = typeof(String);
 
 				string sFilterText = "ISNULL(x_psn_id, '')";
 				// One space-joined string of every searchable field, so a search condition can
@@ -217,9 +217,9 @@ namespace DataMgr
 				sFilterText += " + ' ' + ISNULL(psn_other, '')";
 				sFilterText += " + ' ' + ISNULL(x_psn_editor, '')";
 
-				dr.Expression = sFilterText;
+				dc.Expression = sFilterText;
 
-				_dbExData.View.Table.Columns.Add(dr);
+				_dbExData.View.Table.Columns.Add(dc);
 			}
 
 			// ##################################################
