@@ -513,32 +513,32 @@ namespace DataMgr
 
 		private void setupControlsState()
 		{
-			bool isVisible;
+			bool isEnabled;
 
 
 			// With no rows the whole editor panel is disabled and focus goes to the navigator so
 			// Add is still reachable.
 			if (_dv.Count == 0)
 			{
-				isVisible = false;
+				isEnabled = false;
 				awDbNavigate1.Focus();
 			}
 			else
 			{
-				isVisible = true;
+				isEnabled = true;
 			}
 
 
-			panel1.Enabled = isVisible;
+			panel1.Enabled = isEnabled;
 
 			foreach (Control ctrl in panel3.Controls)
 			{
 				// Exact type checks skip subclasses of TextBox or ComboBox.
 				if (ctrl.GetType() == typeof(TextBox) || ctrl.GetType() == typeof(ComboBox))
 				{
-					ctrl.Enabled = isVisible;
+					ctrl.Enabled = isEnabled;
 
-					if (isVisible)
+					if (isEnabled)
 					{
 						ctrl.BackColor = SystemColors.Window;
 					}
