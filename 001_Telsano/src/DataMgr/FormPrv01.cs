@@ -246,19 +246,19 @@ namespace DataMgr {
 			Pen thickPen = new Pen(Color.Black, 0.3f);
 
 			//----- Alignment
-			StringFormat anchorLTA = new StringFormat();
-			StringFormat anchorLTB = new StringFormat();
-			StringFormat anchorLTC = new StringFormat();
-			StringFormat anchorLTO = new StringFormat();
+			StringFormat sfLeft = new StringFormat();
+			StringFormat sfCenter = new StringFormat();
+			StringFormat sfRight = new StringFormat();
+			StringFormat sfMulti = new StringFormat();
 
-			anchorLTA.Alignment = StringAlignment.Near;
-			anchorLTB.Alignment = StringAlignment.Center;
-			anchorLTC.Alignment = StringAlignment.Far;
+			sfLeft.Alignment = StringAlignment.Near;
+			sfCenter.Alignment = StringAlignment.Center;
+			sfRight.Alignment = StringAlignment.Far;
 
-			anchorLTA.FormatFlags = StringFormatFlags.NoWrap;
-			anchorLTB.FormatFlags = StringFormatFlags.NoWrap;
-			anchorLTC.FormatFlags = StringFormatFlags.NoWrap;
-			anchorLTO.FormatFlags = StringFormatFlags.LineLimit;
+			sfLeft.FormatFlags = StringFormatFlags.NoWrap;
+			sfCenter.FormatFlags = StringFormatFlags.NoWrap;
+			sfRight.FormatFlags = StringFormatFlags.NoWrap;
+			sfMulti.FormatFlags = StringFormatFlags.LineLimit;
 
 			//----- Default print-location
 			float pageRectHeight = 297f;
@@ -284,9 +284,9 @@ namespace DataMgr {
 			strTmp = "Personal Data List";
 			// The title and the date share one rectangle: the title is centred and the date is
 			// right-aligned.
-			e.Graphics.DrawString(strTmp, new Font("Arial Black", 12.0f), brush, new RectangleF(15f, 15, 180, 5), anchorLTB);
+			e.Graphics.DrawString(strTmp, new Font("Arial Black", 12.0f), brush, new RectangleF(15f, 15, 180, 5), sfCenter);
 			strTmp = "Printed Date " + DateTime.Now.ToString("g");
-			e.Graphics.DrawString(strTmp, new Font("Arial", 7.0f), brush, new RectangleF(15f, 15, 180, 5), anchorLTC);
+			e.Graphics.DrawString(strTmp, new Font("Arial", 7.0f), brush, new RectangleF(15f, 15, 180, 5), sfRight);
 
 			e.Graphics.DrawLine(normalPen, 15, 24, 195, 24);
 
@@ -319,73 +319,73 @@ namespace DataMgr {
 				e.Graphics.DrawLine(thinPen, 125f, posY[i] + 2f, 125f, posY[i] + 47f);
 
 				//----- heading
-				e.Graphics.DrawString("ID", new Font("Arial", 9.0f), brush, new RectangleF(17.5f, posY[i] + 3f, 20, 5), anchorLTB);
-				e.Graphics.DrawString("Name", new Font("Arial", 9.0f), brush, new RectangleF(17.5f, posY[i] + 8f, 20, 5), anchorLTB);
-				e.Graphics.DrawString("Nickname", new Font("Arial", 9.0f), brush, new RectangleF(17.5f, posY[i] + 13f, 20, 5), anchorLTB);
-				e.Graphics.DrawString("Zip Code", new Font("Arial", 9.0f), brush, new RectangleF(17.5f, posY[i] + 18f, 20, 5), anchorLTB);
-				e.Graphics.DrawString("Address", new Font("Arial", 9.0f), brush, new RectangleF(17.5f, posY[i] + 25.5f, 20, 5), anchorLTB);
-				e.Graphics.DrawString("Phone 1", new Font("Arial", 9.0f), brush, new RectangleF(17.5f, posY[i] + 33f, 20, 5), anchorLTB);
-				e.Graphics.DrawString("Phone 2", new Font("Arial", 9.0f), brush, new RectangleF(17.5f, posY[i] + 38f, 20, 5), anchorLTB);
-				e.Graphics.DrawString("Phone 3", new Font("Arial", 9.0f), brush, new RectangleF(17.5f, posY[i] + 43f, 20, 5), anchorLTB);
-				e.Graphics.DrawString("E-mail 1", new Font("Arial", 9.0f), brush, new RectangleF(105f, posY[i] + 3f, 20, 5), anchorLTB);
-				e.Graphics.DrawString("E-mail 2", new Font("Arial", 9.0f), brush, new RectangleF(105f, posY[i] + 8f, 20, 5), anchorLTB);
-				e.Graphics.DrawString("Web", new Font("Arial", 9.0f), brush, new RectangleF(105f, posY[i] + 13f, 20, 5), anchorLTB);
-				e.Graphics.DrawString("Item 1", new Font("Arial", 9.0f), brush, new RectangleF(105f, posY[i] + 18f, 20, 5), anchorLTB);
-				e.Graphics.DrawString("Item 2", new Font("Arial", 9.0f), brush, new RectangleF(105f, posY[i] + 23f, 20, 5), anchorLTB);
-				e.Graphics.DrawString("Item 3", new Font("Arial", 9.0f), brush, new RectangleF(105f, posY[i] + 28f, 20, 5), anchorLTB);
-				e.Graphics.DrawString("Others", new Font("Arial", 9.0f), brush, new RectangleF(105f, posY[i] + 38f, 20, 5), anchorLTB);
+				e.Graphics.DrawString("ID", new Font("Arial", 9.0f), brush, new RectangleF(17.5f, posY[i] + 3f, 20, 5), sfCenter);
+				e.Graphics.DrawString("Name", new Font("Arial", 9.0f), brush, new RectangleF(17.5f, posY[i] + 8f, 20, 5), sfCenter);
+				e.Graphics.DrawString("Nickname", new Font("Arial", 9.0f), brush, new RectangleF(17.5f, posY[i] + 13f, 20, 5), sfCenter);
+				e.Graphics.DrawString("Zip Code", new Font("Arial", 9.0f), brush, new RectangleF(17.5f, posY[i] + 18f, 20, 5), sfCenter);
+				e.Graphics.DrawString("Address", new Font("Arial", 9.0f), brush, new RectangleF(17.5f, posY[i] + 25.5f, 20, 5), sfCenter);
+				e.Graphics.DrawString("Phone 1", new Font("Arial", 9.0f), brush, new RectangleF(17.5f, posY[i] + 33f, 20, 5), sfCenter);
+				e.Graphics.DrawString("Phone 2", new Font("Arial", 9.0f), brush, new RectangleF(17.5f, posY[i] + 38f, 20, 5), sfCenter);
+				e.Graphics.DrawString("Phone 3", new Font("Arial", 9.0f), brush, new RectangleF(17.5f, posY[i] + 43f, 20, 5), sfCenter);
+				e.Graphics.DrawString("E-mail 1", new Font("Arial", 9.0f), brush, new RectangleF(105f, posY[i] + 3f, 20, 5), sfCenter);
+				e.Graphics.DrawString("E-mail 2", new Font("Arial", 9.0f), brush, new RectangleF(105f, posY[i] + 8f, 20, 5), sfCenter);
+				e.Graphics.DrawString("Web", new Font("Arial", 9.0f), brush, new RectangleF(105f, posY[i] + 13f, 20, 5), sfCenter);
+				e.Graphics.DrawString("Item 1", new Font("Arial", 9.0f), brush, new RectangleF(105f, posY[i] + 18f, 20, 5), sfCenter);
+				e.Graphics.DrawString("Item 2", new Font("Arial", 9.0f), brush, new RectangleF(105f, posY[i] + 23f, 20, 5), sfCenter);
+				e.Graphics.DrawString("Item 3", new Font("Arial", 9.0f), brush, new RectangleF(105f, posY[i] + 28f, 20, 5), sfCenter);
+				e.Graphics.DrawString("Others", new Font("Arial", 9.0f), brush, new RectangleF(105f, posY[i] + 38f, 20, 5), sfCenter);
 
 				//----- Data
 				//--- ID
 				strTmp = _dv[rowIndex]["x_psn_id"].ToString();
-				e.Graphics.DrawString(strTmp, new Font("Arial", 9.0f), brush, new RectangleF(39f, posY[i] + 3f, 65, 5), anchorLTA);
+				e.Graphics.DrawString(strTmp, new Font("Arial", 9.0f), brush, new RectangleF(39f, posY[i] + 3f, 65, 5), sfLeft);
 				//--- Name
 				strTmp = _dv[rowIndex]["psn_name1"].ToString();
-				e.Graphics.DrawString(strTmp, new Font("Arial", 9.0f), brush, new RectangleF(39f, posY[i] + 8f, 65, 5), anchorLTA);
+				e.Graphics.DrawString(strTmp, new Font("Arial", 9.0f), brush, new RectangleF(39f, posY[i] + 8f, 65, 5), sfLeft);
 				//--- Nickname
 				strTmp = _dv[rowIndex]["psn_name2"].ToString();
-				e.Graphics.DrawString(strTmp, new Font("Arial", 9.0f), brush, new RectangleF(39f, posY[i] + 13f, 65, 5), anchorLTA);
+				e.Graphics.DrawString(strTmp, new Font("Arial", 9.0f), brush, new RectangleF(39f, posY[i] + 13f, 65, 5), sfLeft);
 				//--- Zip Code
 				strTmp = _dv[rowIndex]["psn_zip"].ToString();
-				e.Graphics.DrawString(strTmp, new Font("Arial", 9.0f), brush, new RectangleF(39f, posY[i] + 18f, 65, 5), anchorLTA);
+				e.Graphics.DrawString(strTmp, new Font("Arial", 9.0f), brush, new RectangleF(39f, posY[i] + 18f, 65, 5), sfLeft);
 				//--- Address
 				strTmp = _dv[rowIndex]["psn_address1"].ToString();
-				e.Graphics.DrawString(strTmp, new Font("Arial", 9.0f), brush, new RectangleF(39f, posY[i] + 23f, 65, 5), anchorLTA);
+				e.Graphics.DrawString(strTmp, new Font("Arial", 9.0f), brush, new RectangleF(39f, posY[i] + 23f, 65, 5), sfLeft);
 				//--- "
 				strTmp = _dv[rowIndex]["psn_address2"].ToString();
-				e.Graphics.DrawString(strTmp, new Font("Arial", 9.0f), brush, new RectangleF(39f, posY[i] + 28f, 65, 5), anchorLTA);
+				e.Graphics.DrawString(strTmp, new Font("Arial", 9.0f), brush, new RectangleF(39f, posY[i] + 28f, 65, 5), sfLeft);
 				//--- Phone 1
 				strTmp = _dv[rowIndex]["psn_phone1"].ToString();
-				e.Graphics.DrawString(strTmp, new Font("Arial", 9.0f), brush, new RectangleF(39f, posY[i] + 33f, 65, 5), anchorLTA);
+				e.Graphics.DrawString(strTmp, new Font("Arial", 9.0f), brush, new RectangleF(39f, posY[i] + 33f, 65, 5), sfLeft);
 				//--- Phone 2
 				strTmp = _dv[rowIndex]["psn_phone2"].ToString();
-				e.Graphics.DrawString(strTmp, new Font("Arial", 9.0f), brush, new RectangleF(39f, posY[i] + 38f, 65, 5), anchorLTA);
+				e.Graphics.DrawString(strTmp, new Font("Arial", 9.0f), brush, new RectangleF(39f, posY[i] + 38f, 65, 5), sfLeft);
 				//--- Phone 3
 				strTmp = _dv[rowIndex]["psn_phone3"].ToString();
-				e.Graphics.DrawString(strTmp, new Font("Arial", 9.0f), brush, new RectangleF(39f, posY[i] + 43f, 65, 5), anchorLTA);
+				e.Graphics.DrawString(strTmp, new Font("Arial", 9.0f), brush, new RectangleF(39f, posY[i] + 43f, 65, 5), sfLeft);
 				//--- E-mail 1
 				strTmp = _dv[rowIndex]["psn_mail1"].ToString();
-				e.Graphics.DrawString(strTmp, new Font("Arial", 9.0f), brush, new RectangleF(126.5f, posY[i] + 3f, 65, 5), anchorLTA);
+				e.Graphics.DrawString(strTmp, new Font("Arial", 9.0f), brush, new RectangleF(126.5f, posY[i] + 3f, 65, 5), sfLeft);
 				//--- E-mail 2
 				strTmp = _dv[rowIndex]["psn_mail2"].ToString();
-				e.Graphics.DrawString(strTmp, new Font("Arial", 9.0f), brush, new RectangleF(126.5f, posY[i] + 8f, 65, 5), anchorLTA);
+				e.Graphics.DrawString(strTmp, new Font("Arial", 9.0f), brush, new RectangleF(126.5f, posY[i] + 8f, 65, 5), sfLeft);
 				//--- Web
 				strTmp = _dv[rowIndex]["psn_website"].ToString();
-				e.Graphics.DrawString(strTmp, new Font("Arial", 9.0f), brush, new RectangleF(126.5f, posY[i] + 13f, 65, 5), anchorLTA);
+				e.Graphics.DrawString(strTmp, new Font("Arial", 9.0f), brush, new RectangleF(126.5f, posY[i] + 13f, 65, 5), sfLeft);
 				//--- Item 1
 				strTmp = _dv[rowIndex]["x_psn_itm1"].ToString();
-				e.Graphics.DrawString(strTmp, new Font("Arial", 9.0f), brush, new RectangleF(126.5f, posY[i] + 18f, 65, 5), anchorLTA);
+				e.Graphics.DrawString(strTmp, new Font("Arial", 9.0f), brush, new RectangleF(126.5f, posY[i] + 18f, 65, 5), sfLeft);
 				//--- Item 2
 				strTmp = _dv[rowIndex]["x_psn_itm2"].ToString();
-				e.Graphics.DrawString(strTmp, new Font("Arial", 9.0f), brush, new RectangleF(126.5f, posY[i] + 23f, 65, 5), anchorLTA);
+				e.Graphics.DrawString(strTmp, new Font("Arial", 9.0f), brush, new RectangleF(126.5f, posY[i] + 23f, 65, 5), sfLeft);
 				//--- Item 3
 				strTmp = _dv[rowIndex]["x_psn_itm3"].ToString();
-				e.Graphics.DrawString(strTmp, new Font("Arial", 9.0f), brush, new RectangleF(126.5f, posY[i] + 28f, 65, 5), anchorLTA);
+				e.Graphics.DrawString(strTmp, new Font("Arial", 9.0f), brush, new RectangleF(126.5f, posY[i] + 28f, 65, 5), sfLeft);
 				//--- Others
 				strTmp = _dv[rowIndex]["psn_other"].ToString();
 				// Others is the only field that can wrap. LineLimit keeps it to whole lines within
 				// the 14-high box, while the other fields use NoWrap on a single 5-high line.
-				e.Graphics.DrawString(strTmp, new Font("Arial", 9.0f), brush, new RectangleF(126.5f, posY[i] + 33f, 65, 14), anchorLTO);
+				e.Graphics.DrawString(strTmp, new Font("Arial", 9.0f), brush, new RectangleF(126.5f, posY[i] + 33f, 65, 14), sfMulti);
 
 				rowIndex++;
 			}
@@ -398,7 +398,7 @@ namespace DataMgr {
 			int nowPage = awPrintPreview1.PageNumber;
 			int pageCount = awPrintPreview1.PageCount;
 			strTmp = nowPage.ToString() + " / " + pageCount.ToString();
-			e.Graphics.DrawString(strTmp, new Font("Arial", 8.5f), System.Drawing.Brushes.Black, new RectangleF(15f, 282, 180, 5f), anchorLTB);
+			e.Graphics.DrawString(strTmp, new Font("Arial", 8.5f), System.Drawing.Brushes.Black, new RectangleF(15f, 282, 180, 5f), sfCenter);
 		}
 
 		
