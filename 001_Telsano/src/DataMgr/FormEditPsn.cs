@@ -1423,9 +1423,9 @@ namespace DataMgr
 		private void buttonMail1_Click(object sender, System.EventArgs e)
 		{
 			// Confirming a value.
-			string fileName;
-			fileName = textMail1.Text;
-			if (fileName == "") 
+			string mailAddress;
+			mailAddress = textMail1.Text;
+			if (mailAddress == "") 
 			{
 				string message;
 				message = "Mail address is empty.    ";
@@ -1439,7 +1439,7 @@ namespace DataMgr
 			process = new Process();
 			// The address is handed to the shell as a mailto: link, and the default mail client
 			// opens it. Only empty text is rejected.
-			process.StartInfo.FileName = "mailto:" + fileName;
+			process.StartInfo.FileName = "mailto:" + mailAddress;
 			process.StartInfo.WindowStyle = ProcessWindowStyle.Normal;
 			process.Start();
 		}
@@ -1447,9 +1447,9 @@ namespace DataMgr
 		private void buttonMail2_Click(object sender, System.EventArgs e)
 		{
 			// Confirming a value.
-			string fileName;
-			fileName = textMail2.Text;
-			if (fileName == "") 
+			string mailAddress;
+			mailAddress = textMail2.Text;
+			if (mailAddress == "") 
 			{
 				string message;
 				message = "Mail address is empty.    ";
@@ -1461,7 +1461,7 @@ namespace DataMgr
 			// Start the target process.
 			Process process1;
 			process1 = new Process();
-			process1.StartInfo.FileName = "mailto:" + fileName;
+			process1.StartInfo.FileName = "mailto:" + mailAddress;
 			process1.StartInfo.WindowStyle = ProcessWindowStyle.Normal;
 			process1.Start();
 		}
@@ -1469,8 +1469,8 @@ namespace DataMgr
 		private void buttonWeb_Click(object sender, System.EventArgs e)
 		{
 			// Confirming a value.
-			string fileName = textWeb.Text;
-			if (fileName == "") 
+			string url = textWeb.Text;
+			if (url == "") 
 			{
 				string message;
 				message = "URL of the Web site is empty.    ";
@@ -1480,14 +1480,14 @@ namespace DataMgr
 			}
 
 			// Start the target process.
-			if ((fileName.IndexOf("https://") < 0) && 
-				(fileName.IndexOf("http://") < 0))
+			if ((url.IndexOf("https://") < 0) && 
+				(url.IndexOf("http://") < 0))
 			{
-				fileName = "http://" + fileName;
+				url = "http://" + url;
 			}
 			Process process1;
 			process1 = new Process();
-			process1.StartInfo.FileName = fileName;
+			process1.StartInfo.FileName = url;
 			process1.StartInfo.WindowStyle = ProcessWindowStyle.Normal;
 			process1.Start();
 		}
