@@ -946,7 +946,7 @@ namespace DataMgr
 		{
 			int ret_cnt = 1;
 
-			// Create a FormDbConnection object.
+			// Create an AwDbData object.
 			AwDbData dbData1 = new AwDbData(AppCommon.SrcFileName);
 
 			// Create a SQL.
