@@ -1304,7 +1304,7 @@ namespace DataMgr
 					Form[] aWnd1;
 					// Any open preview child with the same name is closed first, so only one copy
 					// is shown.
-					aWnd1 = AwFormUtility.GetTargetMdiChildren((Form) this.ParentForm, 
+					aWnd1 = AwFormUtility.GetTargetMdiChildren(this.ParentForm, 
 						prv1.Name, null);
 					if (aWnd1 != null)
 					{
@@ -1399,7 +1399,7 @@ namespace DataMgr
 			if (targetForm != null)
 			{
 				aWnd1 = AwFormUtility.GetTargetMdiChildren
-					((Form) this.ParentForm, targetForm.Name, targetTag);
+					(this.ParentForm, targetForm.Name, targetTag);
 				if (aWnd1 != null) 
 				{
 					aWnd1[0].Close();
