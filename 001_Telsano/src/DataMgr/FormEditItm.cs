@@ -680,13 +680,10 @@ namespace DataMgr
 			switch (e.NavigateType)
 			{
 				case AwNavigateType.Add:
-					string[] newRowColsName =  new string[]{"itm_id1", "itm_id2", "itm_editor_id", "itm_timestamp"};
+					e.NewRowModifyColsName  = new string[]{"itm_id1", "itm_id2", "itm_editor_id", "itm_timestamp"};
 					// getNewId runs a database query on each Add, so the ID reflects rows already
 					// saved, not unsaved additions in the view.
-					object[] newRowColsValue = new object[]{_itemGroupId, getNewId(), AppCommon.EditorId, Convert.ToDateTime(AppCommon.GetDateTimeForDB(DateTime.Now))};
-
-					e.NewRowModifyColsName  = newRowColsName;
-					e.NewRowModifyColsValue = newRowColsValue;
+					e.NewRowModifyColsValue = new object[]{_itemGroupId, getNewId(), AppCommon.EditorId, Convert.ToDateTime(AppCommon.GetDateTimeForDB(DateTime.Now))};
 
 					break;
 
