@@ -751,7 +751,7 @@ namespace DataMgr
 			{
 				// Covers slots 0..9, the necessary conditions; the marker shows a yellow bar above
 				// the page button whose page holds any condition.
-				for( int i = 0; i < FILTER1_FIRST_INDEX + 10; i++ )
+				for( int i = 0; i < FILTER2_FIRST_INDEX; i++ )
 				{
 					if( _dbSearch[i].Filter != "" )
 					{
