@@ -367,11 +367,11 @@ namespace DataMgr
 			dc.ColumnName = "x_itm_filter";
 			dc.DataType   = typeof(string);
 			string expr = "itm_id2";
-			expr += " + ' ' + IsNull(itm_name1, '')";
-			expr += " + ' ' + IsNull(itm_sort, '')";
+			expr += " + ' ' + ISNULL(itm_name1, '')";
+			expr += " + ' ' + ISNULL(itm_sort, '')";
 			// In a DataColumn expression a null operand makes the whole concatenation null, so
 			// nullable operands are replaced with empty strings.
-			expr += " + ' ' + IsNull(x_itm_editor, '')";
+			expr += " + ' ' + ISNULL(x_itm_editor, '')";
 			dc.Expression = expr;
 			_dv.Table.Columns.Add(dc);
 
