@@ -116,22 +116,21 @@ Namespace DataMgr
         'Close
         Private Sub FormDlgLogin_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
             Dim testcomp As String
+            Dim mode As AppEditModeType
             ' Only OK is checked; Cancel closes without checks and leaves the properties
             ' unchanged.
             If (DialogResult = DialogResult.OK) Then
                 If (radioMode1.Checked = True) Then
-                    ' The mode is stored before the checks, so it follows the radio choice even
-                    ' when the entry is refused.
-                    _editMode = AppEditModeType.General
+                    mode = AppEditModeType.General
                     testcomp = _generalPassword
                 Else
-                    _editMode = AppEditModeType.Admin
+                    mode = AppEditModeType.Admin
                     testcomp = _adminPassword
                 End If
 
                 ' Position 0 is refused, so the first row of the editor list can never be
-                ' accepted.
-                If (Me.comboEditor.SelectedIndex = 0) Then
+                ' accepted; nor can an empty list, where nothing is selected.
+                If (Me.comboEditor.SelectedIndex <= 0) Then
                     Dim errorMsg As String = "Editor is not right.    "
                     MessageBox.Show(errorMsg, "Confirmation", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     comboEditor.Focus()
@@ -146,8 +145,10 @@ Namespace DataMgr
                     textPassword.Text = ""
                     textPassword.Focus()
                     e.Cancel = True
+                    Return
                 End If
                 'Check OK -> set value
+                _editMode = mode
                 _editorId = comboEditor.SelectedValue.ToString()
             End If
 
