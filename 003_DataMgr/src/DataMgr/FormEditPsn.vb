@@ -441,6 +441,7 @@ Public Class FormEditPsn
                 Dim f1 As Form
                 f1 = New FormDlgSearch(Me.awDbNavigate1.DbExData)
                 f1.ShowDialog(Me)
+                f1.Dispose()
                 setupControlsState()
                 awDbNavigate1.UpdateInformation()
                 Exit Select

@@ -231,43 +231,43 @@ Public Class FormEditPsn
 
         Dim writer As New System.IO.StreamWriter(saveFileName, False, System.Text.Encoding.Default)
 
-        Dim line As String
-        Dim i As Integer
-        Dim colName, colValue As String
+            Dim line As String
+            Dim i As Integer
+            Dim colName, colValue As String
 
-        ' Header Column
-        line = ""
-        For i = 0 To colsLabel.Length - 1
-            colName = colsLabel(i)
-            colName = colName.Replace(vbCrLf, " ")
-            colName = colName.Replace(vbTab, " ")
-            colName = colName.Replace("""", """""")
-
-            If line <> "" Then
-                line &= ","
-            End If
-            line &= """" & colName & """"
-        Next i
-        writer.WriteLine(line)
-
-        ' Data
-        Dim n As Integer
-        ' Rows are written in the view's current order, and only rows the view currently exposes.
-        For n = 0 To _dv.Count - 1
+            ' Header Column
             line = ""
-            For i = 0 To colsName.Length - 1
-                colValue = _dv.Item(n)(colsName(i)).ToString
-                colValue = colValue.Replace(vbCrLf, " ")
-                colValue = colValue.Replace(vbTab, " ")
-                colValue = colValue.Replace("""", """""")
+            For i = 0 To colsLabel.Length - 1
+                colName = colsLabel(i)
+                colName = colName.Replace(vbCrLf, " ")
+                colName = colName.Replace(vbTab, " ")
+                colName = colName.Replace("""", """""")
 
                 If line <> "" Then
                     line &= ","
                 End If
-                line &= """" & colValue & """"
+                line &= """" & colName & """"
             Next i
             writer.WriteLine(line)
-        Next n
+
+            ' Data
+            Dim n As Integer
+            ' Rows are written in the view's current order, and only rows the view currently exposes.
+            For n = 0 To _dv.Count - 1
+                line = ""
+                For i = 0 To colsName.Length - 1
+                    colValue = _dv.Item(n)(colsName(i)).ToString
+                    colValue = colValue.Replace(vbCrLf, " ")
+                    colValue = colValue.Replace(vbTab, " ")
+                    colValue = colValue.Replace("""", """""")
+
+                    If line <> "" Then
+                        line &= ","
+                    End If
+                    line &= """" & colValue & """"
+                Next i
+                writer.WriteLine(line)
+            Next n
 
         writer.Close()
 
