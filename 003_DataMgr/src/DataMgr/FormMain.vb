@@ -973,20 +973,25 @@ Namespace DataMgr
 			dlgSetupPw.ShowDialog( Me )
 
 			If dlgSetupPw.DialogResult = Windows.Forms.DialogResult.OK Then
-				dbData.Open()
+				Dim boolCount As AwBoolCount = New AwBoolCount()
+				boolCount.AddValue( dbData.Open() )
 
 				'------------------------------------------------------
 				'  stmtbl更新
 				sqlStr = "UPDATE stmtbl SET stm_password1 = '" & Replace( dlgSetupPw.GeneralNewPassword, "'", "''" ) & "'"
-				dbData.Execute( sqlStr, False )
+				boolCount.AddValue( dbData.Execute( sqlStr, False ) )
 
 				sqlStr = "UPDATE stmtbl SET stm_password2 = '" & Replace( dlgSetupPw.AdminNewPassword, "'", "''" ) & "'"
-				dbData.Execute( sqlStr, False )
+				boolCount.AddValue( dbData.Execute( sqlStr, False ) )
 
 				dbData.Close()
 
 				Dim message As String
-				message = "Password of data file was set.    "
+				If boolCount.FalseCount = 0 Then
+					message = "Password of data file was set.    "
+				Else
+					message = "An error occurred.    "
+				End If
 				MessageBox.Show( message, "Confirmation", MessageBoxButtons.OK, MessageBoxIcon.Information )
 			End If
 
@@ -1020,12 +1025,14 @@ Namespace DataMgr
 			'----------------------------------------------------------
 			File.Delete( updateInfoFilePath )
 
+			Dim res As HttpWebResponse = Nothing
+			Dim fs As FileStream = Nothing
 			Try
 				Dim req As HttpWebRequest = CType( WebRequest.Create( webSiteUrl ), HttpWebRequest )
-				Dim res As HttpWebResponse = CType( req.GetResponse(), HttpWebResponse )
+				res = CType( req.GetResponse(), HttpWebResponse )
 				Dim stm As Stream = res.GetResponseStream()
 
-				Dim fs As FileStream = New FileStream(updateInfoFilePath, FileMode.Create, FileAccess.Write)
+				fs = New FileStream(updateInfoFilePath, FileMode.Create, FileAccess.Write)
 				Dim dat As Integer
 
 				Do
@@ -1100,6 +1107,9 @@ Namespace DataMgr
 			Catch
 				message = "Can not confirm the latest release.      " & vbCrLf
 				MessageBox.Show( message, "Confirmation", MessageBoxButtons.OK, MessageBoxIcon.Information )
+			Finally
+				If fs IsNot Nothing Then fs.Close()
+				If res IsNot Nothing Then res.Close()
 			End Try
 
 			File.Delete( updateInfoFilePath )
