@@ -38,6 +38,7 @@ Public Class FormDlgAbout
 #Region "Win32 API Private Function Declares"
     Private Declare Function apiSHGetFileInfo Lib "shell32.dll" Alias "SHGetFileInfo" _
            (ByVal pszPath As String, ByVal dwFileAttributes As Int32, ByRef psfi As SHFILEINFO, ByVal cbFileInfo As Int32, ByVal uFlags As Int32) As IntPtr
+    Private Declare Function apiDestroyIcon Lib "user32.dll" Alias "DestroyIcon" (ByVal hIcon As IntPtr) As Boolean
 #End Region
 
     ' フォームのロード
@@ -96,7 +97,10 @@ Public Class FormDlgAbout
         ' A zero return means the shell call failed, so the stock application icon is used
         ' instead.
         If result <> IntPtr.Zero Then
-            image_0 = Icon.FromHandle(info.hIcon).ToBitmap()
+            Using icon_0 As System.Drawing.Icon = System.Drawing.Icon.FromHandle(info.hIcon)
+                image_0 = icon_0.ToBitmap()
+            End Using
+            apiDestroyIcon(info.hIcon)
         Else
             image_0 = System.Drawing.SystemIcons.Application.ToBitmap()
         End If
