@@ -126,19 +126,20 @@ Public Class FormDlgLogin
 
             ' パスワードのチェック
             Dim password As String
+            Dim mode As AppEditModeType
             If Me.radioMode1.Checked Then
-                Me._editMode = AppEditModeType.General
+                mode = AppEditModeType.General
                 password = Me._generalPassword
             Else
-                Me._editMode = AppEditModeType.Admin
+                mode = AppEditModeType.Admin
                 password = Me._adminPassword
             End If
 
             ' エディタの選択チェック
-            If Me.comboEditor.SelectedIndex = 0 Then
+            If Me.comboEditor.SelectedIndex <= 0 Then
                 ' 選択されていないとき（何もないとき含む）
                 Dim message As String = "Editor is not right.    "
-                ' Reached when index 0 is selected, which counts as no editor chosen.
+                ' Reached when index 0 is selected, which counts as no editor chosen, or when nothing is selected.
                 MessageBox.Show(message, "Confirmation", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
 
                 Me.comboEditor.Focus()
@@ -155,8 +156,10 @@ Public Class FormDlgLogin
                 Me.textPassword.Text = ""
                 Me.textPassword.Focus()
                 e.Cancel = True
+                Return
             End If
 
+            Me._editMode = mode
             ' エディタID
             Me._editorId = Me.comboEditor.SelectedValue.ToString()
 
