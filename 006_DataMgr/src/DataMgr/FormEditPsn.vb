@@ -230,6 +230,7 @@ Public Class FormEditPsn
         Cursor.Current = Cursors.WaitCursor
 
         Dim writer As New System.IO.StreamWriter(saveFileName, False, System.Text.Encoding.Default)
+        Try
 
             Dim line As String
             Dim i As Integer
@@ -269,9 +270,11 @@ Public Class FormEditPsn
                 writer.WriteLine(line)
             Next n
 
-        writer.Close()
+        Finally
+            writer.Close()
 
-        Cursor.Current = Cursors.Default
+            Cursor.Current = Cursors.Default
+        End Try
 
         ' Message
         msg = "Completed the output.    "
