@@ -812,13 +812,18 @@ Public Class FormMain
         Dim form As New FormDlgSetupPW(generalPW, adminPW)
         form.ShowDialog(Me)
         If form.DialogResult = Windows.Forms.DialogResult.OK Then
-            db.Open()
+            Dim boolCount As New AwBoolCount
+            boolCount.AddValue(db.Open())
             sqlStr = "UPDATE stmtbl SET stm_password1 = '" & Replace(form.GeneralNewPassword, "'", "''") & "'"
-            db.Execute(sqlStr, False)
+            boolCount.AddValue(db.Execute(sqlStr, False))
             sqlStr = "UPDATE stmtbl SET stm_password2 = '" & Replace(form.AdminNewPassword, "'", "''") & "'"
-            db.Execute(sqlStr, False)
-            db.Close()
-            message = "Password of data file was set.    "
+            boolCount.AddValue(db.Execute(sqlStr, False))
+            boolCount.AddValue(db.Close())
+            If boolCount.FalseCount = 0 Then
+                message = "Password of data file was set.    "
+            Else
+                message = "An error occurred.    "
+            End If
             MessageBox.Show(message, "Confirmation", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
     End Sub
