@@ -573,6 +573,7 @@ Public Class FormPrv01
                 ' The search dialog works on the same data object as the preview.
                 Dim formDlgSearch As New FormDlgSearch(_dbExData)
                 formDlgSearch.ShowDialog(Me)
+                formDlgSearch.Dispose()
 
         End Select
 

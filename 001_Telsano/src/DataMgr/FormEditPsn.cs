@@ -1294,6 +1294,7 @@ namespace DataMgr
 				case 1:
 					Form formDlgSearch = new FormDlgSearch(awDbNavigate1.DbExData);
 					formDlgSearch.ShowDialog(this);
+					formDlgSearch.Dispose();
 					setupControlsState();
 					awDbNavigate1.UpdateInformation();
 					break;

@@ -452,6 +452,7 @@ namespace DataMgr {
 					awPrintPreview1.PageCount = 0;
 					FormDlgSearch frm = new FormDlgSearch(_dbExData);
 					frm.ShowDialog(this);
+					frm.Dispose();
 					break;
 			}
 

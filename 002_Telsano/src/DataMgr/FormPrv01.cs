@@ -382,6 +382,7 @@ namespace DataMgr
                     // it sets is picked up by the rebuild below.
                     FormDlgSearch frm = new FormDlgSearch(_dbExData);
                     frm.ShowDialog(this);
+                    frm.Dispose();
                     break;
             }
 

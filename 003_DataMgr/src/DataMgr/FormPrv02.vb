@@ -333,6 +333,7 @@ Public Class FormPrv02
 
                 ' ユーザーの検索方法選択を待つ
                 searchForm.ShowDialog(Me)
+                searchForm.Dispose()
         End Select
 
         ' 更新されたDataViewから再度PrintSupportを作成する
