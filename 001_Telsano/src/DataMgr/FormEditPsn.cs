@@ -1015,32 +1015,16 @@ namespace DataMgr
 			StreamWriter sw = new StreamWriter(fileName, false, 
 				System.Text.Encoding.Default);
 
-			// Write the title records.
-			string line; 
-			line = "";
-			for (int i = 0; i < colsLabel.Length; i++)
+			try
 			{
-				string val = colsLabel[i];
-				// Every field is quoted. CRLF and tabs become spaces and quotes are doubled.
-				// Example: a"b becomes "a""b". A lone CR or LF is kept as it is.
-				val = val.Replace("\r\n", " ");
-				val = val.Replace("\t", " ");
-				val = val.Replace("\"", "\"\"");
-				if (line != "")
-				{
-					line += ",";
-				}
-				line += ("\"" + val + "\"");
-			}
-			sw.WriteLine(line);
-
-			// Write the data records.
-			for (int j = 0; j < _dv.Count; j++)
-			{
+				// Write the title records.
+				string line; 
 				line = "";
-				for (int i = 0; i < colsName.Length; i++)
+				for (int i = 0; i < colsLabel.Length; i++)
 				{
-					string val = _dv[j][colsName[i]].ToString();
+					string val = colsLabel[i];
+					// Every field is quoted. CRLF and tabs become spaces and quotes are doubled.
+					// Example: a"b becomes "a""b". A lone CR or LF is kept as it is.
 					val = val.Replace("\r\n", " ");
 					val = val.Replace("\t", " ");
 					val = val.Replace("\"", "\"\"");
@@ -1051,11 +1035,32 @@ namespace DataMgr
 					line += ("\"" + val + "\"");
 				}
 				sw.WriteLine(line);
-			}
 
-			// Close the file.
-			sw.Close();
-			Cursor.Current = Cursors.Default;
+				// Write the data records.
+				for (int j = 0; j < _dv.Count; j++)
+				{
+					line = "";
+					for (int i = 0; i < colsName.Length; i++)
+					{
+						string val = _dv[j][colsName[i]].ToString();
+						val = val.Replace("\r\n", " ");
+						val = val.Replace("\t", " ");
+						val = val.Replace("\"", "\"\"");
+						if (line != "")
+						{
+							line += ",";
+						}
+						line += ("\"" + val + "\"");
+					}
+					sw.WriteLine(line);
+				}
+			}
+			finally
+			{
+				// Close the file.
+				sw.Close();
+				Cursor.Current = Cursors.Default;
+			}
 			string message = "Completed the output.    ";
 			MessageBox.Show(message, "Confirmation",
 				MessageBoxButtons.OK, MessageBoxIcon.Information);

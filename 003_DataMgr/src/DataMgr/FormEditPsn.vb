@@ -217,28 +217,14 @@ Public Class FormEditPsn
         Cursor.Current = Cursors.WaitCursor
         ' False overwrites an existing file. Encoding.Default is the system ANSI code page.
         Dim outFile As New StreamWriter(outFileName, False, Encoding.Default)
-
-        Dim line As String
-        line = ""
-        Dim i, j As Integer
-        For j = 0 To colsLabel.Length - 1
-            Dim str As String = colsLabel(j)
-            ' Every field is quoted and inner quotes are doubled. CR-LF and tab become spaces, so
-            ' each record stays on one line.
-            str = str.Replace(ControlChars.CrLf, " ")
-            str = str.Replace(ControlChars.Tab, " ")
-            str = str.Replace(ControlChars.Quote, """""")
-            If line <> "" Then
-                line &= ","
-            End If
-            line &= """" & str & """"
-        Next
-        outFile.WriteLine(line)
-
-        For i = 0 To _dv.Count - 1
+        Try
+            Dim line As String
             line = ""
-            For j = 0 To colsName.Length - 1
-                Dim str As String = _dv.Item(i)(colsName(j)).ToString()
+            Dim i, j As Integer
+            For j = 0 To colsLabel.Length - 1
+                Dim str As String = colsLabel(j)
+                ' Every field is quoted and inner quotes are doubled. CR-LF and tab become spaces, so
+                ' each record stays on one line.
                 str = str.Replace(ControlChars.CrLf, " ")
                 str = str.Replace(ControlChars.Tab, " ")
                 str = str.Replace(ControlChars.Quote, """""")
@@ -248,10 +234,26 @@ Public Class FormEditPsn
                 line &= """" & str & """"
             Next
             outFile.WriteLine(line)
-        Next
-        outFile.Close()
 
-        Cursor.Current = Cursors.Default
+            For i = 0 To _dv.Count - 1
+                line = ""
+                For j = 0 To colsName.Length - 1
+                    Dim str As String = _dv.Item(i)(colsName(j)).ToString()
+                    str = str.Replace(ControlChars.CrLf, " ")
+                    str = str.Replace(ControlChars.Tab, " ")
+                    str = str.Replace(ControlChars.Quote, """""")
+                    If line <> "" Then
+                        line &= ","
+                    End If
+                    line &= """" & str & """"
+                Next
+                outFile.WriteLine(line)
+            Next
+        Finally
+            outFile.Close()
+
+            Cursor.Current = Cursors.Default
+        End Try
         Dim message As String = "Completed the output.    "
         MessageBox.Show(message, "Confirmation", MessageBoxButtons.OK, MessageBoxIcon.Information)
 

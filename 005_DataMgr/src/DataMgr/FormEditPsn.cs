@@ -284,56 +284,61 @@ namespace DataMgr
             StreamWriter sw = new StreamWriter(fileName, false,
                 Encoding.Default);
 
-            // Create a header.
-            string wk;
-            wk = "";
-            for (int i = 0; i < colsLabel.Length; i++)
+            try
             {
-                string label = colsLabel[i];
-
-                // Replace some strings.
-                label = label.Replace("\r\n", " ");
-                label = label.Replace("\t", " ");
-                // Embedded double quotes are doubled, as CSV quoting requires, because every field
-                // is wrapped in quotes.
-                label = label.Replace("\"", "\"\"");
-
-                if (wk != "")
-                {
-                    wk += ",";
-                }
-                wk += "\"" + label + "\"";
-            }
-            sw.WriteLine(wk);
-
-            // Output data.
-            for (int i = 0; i < _dv.Count; i++)
-            {
+                // Create a header.
+                string wk;
                 wk = "";
-                for (int j = 0; j < colsName.Length; j++)
+                for (int i = 0; i < colsLabel.Length; i++)
                 {
-                    // DBNull values come out as an empty string.
-                    string data = _dv[i][colsName[j]].ToString();
+                    string label = colsLabel[i];
 
                     // Replace some strings.
-                    data = data.Replace("\r\n", " ");
-                    data = data.Replace("\t", " ");
-                    data = data.Replace("\"", "\"\"");
+                    label = label.Replace("\r\n", " ");
+                    label = label.Replace("\t", " ");
+                    // Embedded double quotes are doubled, as CSV quoting requires, because every field
+                    // is wrapped in quotes.
+                    label = label.Replace("\"", "\"\"");
 
                     if (wk != "")
                     {
                         wk += ",";
                     }
-                    wk += "\"" + data + "\"";
+                    wk += "\"" + label + "\"";
                 }
                 sw.WriteLine(wk);
+
+                // Output data.
+                for (int i = 0; i < _dv.Count; i++)
+                {
+                    wk = "";
+                    for (int j = 0; j < colsName.Length; j++)
+                    {
+                        // DBNull values come out as an empty string.
+                        string data = _dv[i][colsName[j]].ToString();
+
+                        // Replace some strings.
+                        data = data.Replace("\r\n", " ");
+                        data = data.Replace("\t", " ");
+                        data = data.Replace("\"", "\"\"");
+
+                        if (wk != "")
+                        {
+                            wk += ",";
+                        }
+                        wk += "\"" + data + "\"";
+                    }
+                    sw.WriteLine(wk);
+                }
             }
+            finally
+            {
+                // Close the file.
+                sw.Close();
 
-            // Close the file.
-            sw.Close();
-
-            // Show the default cursor.
-            Cursor.Current = Cursors.Default;
+                // Show the default cursor.
+                Cursor.Current = Cursors.Default;
+            }
 
             string message2;
             message2 = "Completed the output.    ";
