@@ -1281,14 +1281,23 @@ namespace DataMgr
 
 			if (formDlgSetupPW.DialogResult == DialogResult.OK)
 			{
-				awDbData.Open();
+				AwBoolCount awBoolCount = new AwBoolCount();
+				awBoolCount.AddValue(awDbData.Open());
 				sql = "UPDATE stmtbl SET stm_password1 = '" + quoteSql(formDlgSetupPW.GeneralNewPassword) + "'";
-				awDbData.Execute(sql, false);
+				awBoolCount.AddValue(awDbData.Execute(sql, false));
 				sql = "UPDATE stmtbl SET stm_password2 = '" + quoteSql(formDlgSetupPW.AdminNewPassword) + "'";
-				awDbData.Execute(sql, false);
+				awBoolCount.AddValue(awDbData.Execute(sql, false));
 				awDbData.Close();
 
-				string msg = "Password of data file was set." + "    ";
+				string msg;
+				if (awBoolCount.FalseCount == 0)
+				{
+					msg = "Password of data file was set." + "    ";
+				}
+				else
+				{
+					msg = "An error occurred." + "    ";
+				}
 				MessageBox.Show(msg , "Confirmation", MessageBoxButtons.OK , MessageBoxIcon.Information);
 			}
 		}

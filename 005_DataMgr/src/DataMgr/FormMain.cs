@@ -993,24 +993,30 @@ namespace DataMgr {
       objFormDlg.ShowDialog( this );
 
       if( objFormDlg.DialogResult == DialogResult.OK ) {
-        objDbData.Open();
+        Telsano.Utility.AwBoolCount objBoolCount = new AwBoolCount();
+        objBoolCount.AddValue( objDbData.Open() );
         strSql =
           "UPDATE stmtbl" +
           " SET stm_password1 = '" +
           ( objFormDlg.GeneralNewPassword ?? "" ).Replace( "'", "''" ) +
           "'";
-        objDbData.Execute( strSql, false );
+        objBoolCount.AddValue( objDbData.Execute( strSql, false ) );
 
         strSql =
           "UPDATE stmtbl" +
           " SET stm_password2 = '" +
           ( objFormDlg.AdminNewPassword ?? "" ).Replace( "'", "''" ) +
           "'";
-        objDbData.Execute( strSql, false );
+        objBoolCount.AddValue( objDbData.Execute( strSql, false ) );
 
         objDbData.Close();
 
-        string strInfo = "Password of data file was set.    ";
+        string strInfo;
+        if( objBoolCount.FalseCount == 0 ) {
+          strInfo = "Password of data file was set.    ";
+        } else {
+          strInfo = "An error occurred.    ";
+        }
         MessageBox.Show(
           strInfo,
           "Confirmation",
