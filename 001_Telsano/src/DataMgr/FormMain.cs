@@ -1341,13 +1341,15 @@ namespace DataMgr
 			// Delete update message file.
 			File.Delete(localPath);
 
+			HttpWebResponse hwResponse = null;
+			FileStream fs = null;
 			try
 			{
 				HttpWebRequest hwRequest = (HttpWebRequest)WebRequest.Create(uuiURL);
-				HttpWebResponse hwResponse = (HttpWebResponse)hwRequest.GetResponse();
+				hwResponse = (HttpWebResponse)hwRequest.GetResponse();
 
 				Stream ns = hwResponse.GetResponseStream();
-				FileStream fs = new FileStream(localPath, FileMode.Create, FileAccess.Write);
+				fs = new FileStream(localPath, FileMode.Create, FileAccess.Write);
 				int nextByte;
 				while(true)
 				{
@@ -1416,6 +1418,17 @@ namespace DataMgr
 			{
 				msg = "Can not confirm the latest release." + "      \r\n";
 				MessageBox.Show(msg , "Confirmation", MessageBoxButtons.OK , MessageBoxIcon.Information );
+			}
+			finally
+			{
+				if (fs != null)
+				{
+					fs.Close();
+				}
+				if (hwResponse != null)
+				{
+					hwResponse.Close();
+				}
 			}
 
 			// Delete update message file.
