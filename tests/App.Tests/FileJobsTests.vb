@@ -177,6 +177,16 @@ Public Class FileJobsTests
 		Assert.StartsWith( "Confirmation|Password is not right. Please input again.", Assert.Single( messages ) )
 		Assert.Equal( "Data Manager - " & fileName & "  Editor: Editor04", _form.Text )
 		Assert.Equal( AppEditModeType.Admin, AppCommon.EditMode )
+
+		' With no editor in the list nothing is selected: refused too, and Cancel keeps the last login.
+		Execute( fileName, "DELETE FROM itmtbl WHERE itm_id1 = '101'" )
+		messages.Clear()
+		Click( "menuFileOpen", fileName, Sub(f)
+			Login( messages, False, -1, "gen" )( f )
+			Press( f, "Cancel" )
+		End Sub )
+		Assert.StartsWith( "Confirmation|Editor is not right.", Assert.Single( messages ) )
+		Assert.Equal( "Data Manager - " & fileName & "  Editor: Editor04", _form.Text )
 	End Sub
 
 	<Fact>

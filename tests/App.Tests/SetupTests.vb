@@ -120,6 +120,13 @@ Public Class SetupTests
 		Drive( "menuSetupPassword_Click", Enter( False, "", "g1", "g1" ), Reply( DialogResult.OK ) )
 		Drive( "menuSetupPassword_Click", Enter( True, "a1", "", "" ), Reply( DialogResult.Yes ), Reply( DialogResult.OK ) )
 		Assert.Equal( "g1|", Scalar( "SELECT stm_password1 FROM stmtbl" ) & "|" & Scalar( "SELECT stm_password2 FROM stmtbl" ) )
+
+		' The data file is gone when OK is pressed: the update fails, and the message says so.
+		seen = Drive( "menuSetupPassword_Click", Sub(f)
+			File.Delete( _file )
+			Enter( False, "g1", "g2", "g2" )( f )
+		End Sub, Reply( DialogResult.OK ) )
+		Assert.StartsWith( "Confirmation|An error occurred.", seen.Last() )
 	End Sub
 
 End Class
