@@ -115,17 +115,17 @@ Namespace DataMgr
 
         'Close
         Private Sub FormDlgLogin_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
-            Dim testcomp As String
+            Dim password As String
             Dim mode As AppEditModeType
             ' Only OK is checked; Cancel closes without checks and leaves the properties
             ' unchanged.
             If (DialogResult = DialogResult.OK) Then
                 If (radioMode1.Checked = True) Then
                     mode = AppEditModeType.General
-                    testcomp = _generalPassword
+                    password = _generalPassword
                 Else
                     mode = AppEditModeType.Admin
-                    testcomp = _adminPassword
+                    password = _adminPassword
                 End If
 
                 ' Position 0 is refused, so the first row of the editor list can never be
@@ -139,7 +139,7 @@ Namespace DataMgr
                     Return
                 End If
 
-                If (textPassword.Text <> testcomp) Then
+                If (textPassword.Text <> password) Then
                     Dim errorMsg As String = "Password is not right. Please input again.    "
                     MessageBox.Show(errorMsg, "Confirmation", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     textPassword.Text = ""
