@@ -440,10 +440,10 @@ Public Class FormEditPsn
 
         Select Case toolBar1.Buttons.IndexOf(e.Button)
             Case 1
-                Dim f1 As Form
-                f1 = New FormDlgSearch(Me.awDbNavigate1.DbExData)
-                f1.ShowDialog(Me)
-                f1.Dispose()
+                Dim searchForm As Form
+                searchForm = New FormDlgSearch(Me.awDbNavigate1.DbExData)
+                searchForm.ShowDialog(Me)
+                searchForm.Dispose()
                 setupControlsState()
                 awDbNavigate1.UpdateInformation()
                 Exit Select
