@@ -139,7 +139,8 @@ Public Class FormDlgLogin
             If Me.comboEditor.SelectedIndex <= 0 Then
                 ' 選択されていないとき（何もないとき含む）
                 Dim message As String = "Editor is not right.    "
-                ' Reached when index 0 is selected, which counts as no editor chosen, or when nothing is selected.
+                ' Reached when index 0 is selected, which counts as no editor chosen, or when nothing
+                ' is selected.
                 MessageBox.Show(message, "Confirmation", MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
 
                 Me.comboEditor.Focus()
