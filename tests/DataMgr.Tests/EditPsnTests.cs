@@ -108,6 +108,9 @@ namespace DataMgr.Tests
 			nav.SearchDisplayText = "zuk";
 			Click(nav, "toolBar3", 0);
 			Assert.Equal(new[] { "1", "1", "Suzuki" }, new[] { nav.RowNumberDisplayText, nav.RowCountDisplayText, Text(psn, "textName1") });
+			nav.SearchDisplayText = "k*i";
+			Click(nav, "toolBar3", 0);
+			Assert.Equal("0", nav.RowCountDisplayText);
 			Click(nav, "toolBar3", 1);
 			Assert.Equal("2", nav.RowCountDisplayText);
 

@@ -74,12 +74,17 @@ namespace Telsano.Tests
 		}
 
 		[Fact]
-		public void QuoteInTextIsDoubled()
+		public void QuoteInTextIsDoubledAndLikeTakesWildcardsAsTyped()
 		{
 			AwDbSearch s = search();
 			s.SettingText = "1;O'Brien;-1;1";
 			Assert.Equal("psn_name1 = 'O''Brien'", s.Filter);
 			Assert.Equal("O'Brien", names(s.Filter));
+			s.SettingText = "1;B*o[%];-1;3";
+			Assert.Equal("psn_name1 Like '*B[*]o[[][%][]]*'", s.Filter);
+			Assert.Equal("", names(s.Filter));
+			s.SettingText = "1;B*;-1;1";
+			Assert.Equal("psn_name1 = 'B*'", s.Filter);
 		}
 
 		[Fact]

@@ -6,6 +6,7 @@ namespace Telsano.Data
 	using System.Data;
 	using System.Drawing;
 	using System.Resources;
+	using System.Text.RegularExpressions;
 	using System.Windows.Forms;
 
 
@@ -988,9 +989,11 @@ namespace Telsano.Data
 		{
 			string condition;
 
+			// Brackets and the wildcards * and % typed by the user are put in brackets, so that
+			// they match as themselves: a*b becomes a[*]b.
 			if (searchText != "")
 				if (_searchColName != "")
-					condition = _searchColName + " Like '*" + searchText.Replace("'", "''") + "*'";
+					condition = _searchColName + " Like '*" + Regex.Replace(searchText.Replace("'", "''"), @"[\[\]*%]", "[$0]") + "*'";
 				else condition = "";
 			else
 				condition = "";

@@ -2,6 +2,7 @@ using System;
 using System.Drawing;
 using System.ComponentModel;
 using System.Data;
+using System.Text.RegularExpressions;
 using System.Windows.Forms;
 
 namespace Telsano.Data
@@ -345,8 +346,11 @@ namespace Telsano.Data
 				else
 				{
 					// Single quotes are doubled so typed text stays inside the quoted literal.
-					// Example: O'Brien becomes 'O''Brien'.
-					ret = this._targetCol[itemNo] + conditionText + "'" + like + textCondition.Text.Replace("'", "''") + like + "'";
+					// Example: O'Brien becomes 'O''Brien'. In a Like, brackets and the wildcards * and %
+					// are put in brackets, so that they match as typed: a*b becomes a[*]b.
+					string text = textCondition.Text.Replace("'", "''");
+					if (like != "") text = Regex.Replace(text, @"[\[\]*%]", "[$0]");
+					ret = this._targetCol[itemNo] + conditionText + "'" + like + text + like + "'";
 				}
 			}
 			else
