@@ -169,6 +169,15 @@ namespace DataMgr.Tests
 
 			Assert.Equal("Theirs", Text(psn, "textName1"));
 
+			// The same conflict met by a click in the list is reported once, as Uncompleted.
+			var results = new System.Collections.Generic.List<AwNavigateResult>();
+			nav.NavigateCompleted += (s, e) => results.Add(e.NavigateResult);
+			new AwDbData(_file).Execute("UPDATE psntbl SET psn_name1 = 'Theirs again' WHERE psn_id2 = '00001'", true);
+			Type((Control)Member(psn, "textName1"), "Mine again");
+			ListBox list = (ListBox)Member(psn, "listNavigate");
+			Answer(() => { Call(nav, "navigateListBox_MouseDown", list, null); Call(nav, "navigateListBox_MouseUp", list, null); });
+			Assert.Equal(AwNavigateResult.Uncompleted, Assert.Single(results));
+
 			new AwDbData(_file).Execute("UPDATE psntbl SET psn_name1 = 'Later' WHERE psn_id2 = '00001'", true);
 			Assert.Contains("Deletion is canceled and the latest data is loaded.",
 				Answer(() => Key(psn, Keys.Delete), f => f.DialogResult = DialogResult.Yes).Last());

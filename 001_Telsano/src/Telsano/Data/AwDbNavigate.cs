@@ -81,6 +81,7 @@ namespace Telsano.Data
 		private int _navigateListBoxTopIndex = 0;
 		private int _navigateListBoxSelectedIndex = 0;
 		private Object _bmbCurrent = null;
+		private AwNavigateResult _listBoxNavigateResult = AwNavigateResult.Completed;
 		private bool _newRowAdded = false;
 		private bool _keyCancelRequested = false;
 
@@ -1278,13 +1279,14 @@ namespace Telsano.Data
 			// The list box splits a move across the mouse events: MouseDown commits the row still
 			// shown before the list box changes the selection, and MouseUp finishes the move
 			// afterwards.
-			navigateSub1(AwNavigateType.MoveByListBox);
+			_listBoxNavigateResult = navigateSub1(AwNavigateType.MoveByListBox);
 		}
 
 		private void navigateListBox_MouseUp(object sender,
 			System.Windows.Forms.MouseEventArgs e)
 		{
-			if (_dataBindingEnabled)
+			// A move cancelled at MouseDown, or whose save failed there, ends there as Uncompleted.
+			if (_dataBindingEnabled && _listBoxNavigateResult == AwNavigateResult.Completed)
 				navigateSub2(AwNavigateType.MoveByListBox);
 			UpdateInformation();
 
