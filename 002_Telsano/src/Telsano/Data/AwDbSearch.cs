@@ -2,6 +2,7 @@ using System;
 using System.Drawing;
 using System.Windows.Forms;
 using System.Data;
+using System.Text.RegularExpressions;
 
 namespace Telsano.Data
 {
@@ -235,9 +236,13 @@ namespace Telsano.Data
 						retFilter = "";
 					}
 				}else{
-					// Quotes are doubled so the text stays one literal: O'Neil becomes 'O''Neil'.
+					// Quotes are doubled so the text stays one literal: O'Neil becomes 'O''Neil'. In a
+					// Like, brackets and the wildcards * and % are put in brackets, so that they match as
+					// typed: a*b becomes a[*]b.
+					string text = textCondition.Text.Replace("'" , "''");
+					if(targetText != "") text = Regex.Replace(text, @"[\[\]*%]", "[$0]");
 					retFilter = _targetCol[itemIndex] + operatorText 
-						+ "'" + targetText + textCondition.Text.Replace("'" , "''") + targetText + "'";
+						+ "'" + targetText + text + targetText + "'";
 				}
 			}else{
 				retFilter = "";

@@ -25,6 +25,7 @@ Namespace Telsano.Data
         Private _navigateListBoxSelectedIndex As Integer = 0
 
         Private _bmbCurrent As Object = Nothing
+        Private _listBoxNavigateResult As AwNavigateResult = AwNavigateResult.Completed
         Private _newRowAdded As Boolean = False
         Private _keyCancelRequested As Boolean = False
 
@@ -651,8 +652,10 @@ Namespace Telsano.Data
                 If _searchColName <> "" Then
                     ' The filter matches the text anywhere in the search column, with single
                     ' quotes doubled so they do not end the literal. For example, O'Brien becomes
-                    ' Like '*O''Brien*'. Empty text, or no search column, clears the filter.
-                    searchCondition = _searchColName & " Like '*" & searchText.Replace("'", "''") & "*'"
+                    ' Like '*O''Brien*'. Brackets and the wildcards * and % are put in brackets, so
+                    ' that they match as typed: a*b becomes a[*]b. Empty text, or no search column,
+                    ' clears the filter.
+                    searchCondition = _searchColName & " Like '*" & System.Text.RegularExpressions.Regex.Replace(searchText.Replace("'", "''"), "[\[\]*%]", "[$0]") & "*'"
                 Else
                     searchCondition = ""
                 End If
@@ -1224,11 +1227,12 @@ Namespace Telsano.Data
         ''' afterwards.
         ''' </summary>
         Private Sub navigateListBox_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
-            navigateSub1(AwNavigateType.MoveByListBox)
+            _listBoxNavigateResult = navigateSub1(AwNavigateType.MoveByListBox)
         End Sub
 
         Private Sub navigateListBox_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
-            If _dataBindingEnabled = True Then
+            ' A move cancelled at MouseDown, or whose save failed there, ends there as Uncompleted.
+            If _dataBindingEnabled = True AndAlso _listBoxNavigateResult = AwNavigateResult.Completed Then
                 navigateSub2(AwNavigateType.MoveByListBox)
             End If
             UpdateInformation()

@@ -196,12 +196,15 @@ Namespace Telsano.Data
                     End If
                 Else
                     ' Single quotes are doubled so the text cannot end the literal: O'Neil becomes
-                    ' 'O''Neil'.
+                    ' 'O''Neil'. In a Like, brackets and the wildcards * and % are put in brackets,
+                    ' so that they match as typed: a*b becomes a[*]b.
+                    Dim conditionValue As String = textCondition.Text.Replace("'", "''")
+                    If beforeValue <> "" Then conditionValue = System.Text.RegularExpressions.Regex.Replace(conditionValue, "[\[\]*%]", "[$0]")
                     filter = _targetCol(itemIndex) & _
                                 comparisonOperator & _
                                 "'" & _
                                 beforeValue & _
-                                textCondition.Text.Replace("'", "''") & _
+                                conditionValue & _
                                 beforeValue & _
                                 "'"
 

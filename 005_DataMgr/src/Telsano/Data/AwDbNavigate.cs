@@ -33,6 +33,7 @@ namespace Telsano.Data
         private int _navigateListBoxTopIndex = 0;
         private int _navigateListBoxSelectedIndex = 0;
         private object _bmbCurrent = null;
+        private AwNavigateResult _listBoxNavigateResult = AwNavigateResult.Completed;
         private string _searchColName = "";
         private string _sortText = "";
         private bool _newRowAdded = false;
@@ -1298,12 +1299,13 @@ namespace Telsano.Data
         {
             // Runs before the list box changes its selection, so the current row is still the one
             // being left.
-            navigateSub1(AwNavigateType.MoveByListBox);
+            _listBoxNavigateResult = navigateSub1(AwNavigateType.MoveByListBox);
         }
 
         private void navigateListBox_MouseUp(object sender, MouseEventArgs e)
         {
-            if (_dataBindingEnabled)
+            // A move cancelled at MouseDown, or whose save failed there, ends there as Uncompleted.
+            if (_dataBindingEnabled && _listBoxNavigateResult == AwNavigateResult.Completed)
             {
                 // Runs after the list box has moved the binding position, so the saved-row
                 // comparison in navigateSub2 sees the new item.

@@ -471,9 +471,10 @@ Partial Public Class AwDbNavigate
         If searchText <> "" Then
             If _searchColName <> "" Then
                 ' Single quotes are doubled for the RowFilter string literal; "O'Neil" becomes
-                ' 'O''Neil'. Wrapping the text in * makes the match a "contains" match. The column
-                ' name is inserted as it is.
-                rowFilter = _searchColName & " Like '*" & searchText.Replace("'", "''") & "*'"
+                ' 'O''Neil'. Brackets and the wildcards * and % are put in brackets, so that they
+                ' match as typed: a*b becomes a[*]b. Wrapping the text in * makes the match a
+                ' "contains" match. The column name is inserted as it is.
+                rowFilter = _searchColName & " Like '*" & System.Text.RegularExpressions.Regex.Replace(searchText.Replace("'", "''"), "[\[\]*%]", "[$0]") & "*'"
             Else
                 rowFilter = ""
             End If
@@ -493,6 +494,10 @@ Partial Public Class AwDbNavigate
     ''' the same item current.
     ''' </summary>
     Private _bmbCurrent As Object = Nothing
+    ''' <summary>
+    ''' The first phase's result at MouseDown; MouseUp runs the second phase only after Completed.
+    ''' </summary>
+    Private _listBoxNavigateResult As AwNavigateResult = AwNavigateResult.Completed
     ''' <summary>
     ''' Set after an Add; the next Search reloads the table first.
     ''' </summary>
@@ -925,11 +930,12 @@ Partial Public Class AwDbNavigate
 
     Private Sub navigateListBox_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
         ' Mouse down saves the current row. Mouse up then performs the move to the clicked row.
-        navigateSub1(AwNavigateType.MoveByListBox)
+        _listBoxNavigateResult = navigateSub1(AwNavigateType.MoveByListBox)
     End Sub
 
     Private Sub navigateListBox_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs)
-        If _dataBindingEnabled Then navigateSub2(AwNavigateType.MoveByListBox)
+        ' A move cancelled at MouseDown, or whose save failed there, ends there as Uncompleted.
+        If _dataBindingEnabled AndAlso _listBoxNavigateResult = AwNavigateResult.Completed Then navigateSub2(AwNavigateType.MoveByListBox)
         UpdateInformation()
         ' Focus leaves the list box, which has TabStop off.
         textDummy.Focus()
